@@ -103,7 +103,7 @@ Friend Class frmUpdateDatabase
         [iN] = InStr(sDatabasePath, ".")
         sDatabasePath = Microsoft.VisualBasic.Left(sDatabasePath, ([iN] - 1))
 
-        Dim sNewDatabasePath As String = sDatabasePath & "_" & Format(Now, "yyyymmdd") & ".bck"
+        Dim sNewDatabasePath As String = sDatabasePath & "_" & Format(Now, "yyyyMMdd") & ".bck"
         Dim sTemp As String = sDatabasePath & ".db2"
         Dim sOriginal As String = sDatabasePath & ".bck"
 
@@ -183,7 +183,7 @@ Friend Class frmUpdateDatabase
             tmpName = My.Application.Info.DirectoryPath & "\temp.db2"
 
             '--- open a logfile
-            strLogFile = My.Application.Info.DirectoryPath & "\GarviRio_Net_Update_" & Format(Now, "Short date") & ".txt"
+            strLogFile = My.Application.Info.DirectoryPath & "\GarviRio_Net_Update_" & Format(Now, "yyyyMMdd") & ".txt"
             FileOpen(1, strLogFile, OpenMode.Output, OpenAccess.Default, OpenShare.Default, -1)
             PrintLine(1, "Compress/Compact Log from the: " & Format(Now, "Short date"))
             PrintLine(1)
@@ -232,7 +232,8 @@ Friend Class frmUpdateDatabase
             '--- show the log in notepad
             Dim Pr As Process = New Process
             ' Opens the log with the program that is associated with .txt files.
-            Pr.StartInfo.FileName = strLogFile
+            Pr.StartInfo.FileName = "xdg-open"
+            Pr.StartInfo.Arguments = """" & Replace(strLogFile, "\", "/") & """"
             Pr.Start()
         Catch
             Err.Clear()
