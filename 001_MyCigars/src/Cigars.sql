@@ -48,7 +48,7 @@ CREATE TABLE Country (
     CountryID INTEGER PRIMARY KEY AUTOINCREMENT,
     Country TEXT,
     Currency TEXT,
-    ExchangeRate REAL NOT NULL ON CONFLICT REPLACE DEFAULT 0.0,
+    ExchangeRate DOUBLE NOT NULL ON CONFLICT REPLACE DEFAULT 0.0,
     CountryPrefix INTEGER NOT NULL ON CONFLICT REPLACE DEFAULT 0,
     CountryFix TEXT,
     CountryLanguage TEXT,
@@ -100,7 +100,7 @@ CREATE TABLE Cigars (
     CigarCrafted TEXT,
     CigarStoreID INTEGER NOT NULL ON CONFLICT REPLACE DEFAULT 0,
     CigarStore TEXT,
-    CigarPurchasePrice REAL NOT NULL ON CONFLICT REPLACE DEFAULT 0.0,
+    CigarPurchasePrice DOUBLE NOT NULL ON CONFLICT REPLACE DEFAULT 0.0,
     CigarPurchasePriceDim TEXT,
     CigarStoreComments TEXT,
     CigarLastSmoked TEXT,
@@ -230,6 +230,18 @@ CREATE TABLE frmEditHelp (
     MyLanguage TEXT,
     Label1 TEXT,
     Label2 TEXT
+);
+
+CREATE TABLE frmEmail (
+    RecID INTEGER PRIMARY KEY AUTOINCREMENT,
+    MyLanguage TEXT,
+    Form TEXT,
+    Label1 TEXT,
+    Label2 TEXT,
+    Label3 TEXT,
+    btnSend TEXT,
+    Msg1 TEXT,
+    Msg2 TEXT
 );
 
 CREATE TABLE frmHelp (
@@ -410,6 +422,10 @@ INSERT INTO frmCountry (MyLanguage, Form, Label1, Label2, Label3, Label4, Label5
 
 INSERT INTO frmEditHelp (MyLanguage, Label1, Label2)
     VALUES ('English', 'The English Text', 'Your Language Text');
+
+INSERT INTO frmEmail (MyLanguage, Form, Label1, Label2, Label3, btnSend, Msg1, Msg2)
+    VALUES ('English', 'E-mail', 'To:', 'Subject:', 'Message:', 'Send This Mail',
+        'Please enter a valid e-mail address for the recipient.', 'Mail sent !');
 
 INSERT INTO frmHelp (MyLanguage, Form)
     VALUES ('English', 'Help');

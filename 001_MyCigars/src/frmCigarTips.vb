@@ -4,7 +4,7 @@ Imports System.Data.OleDb
 ''' Screen for browsing and editing cigar tips and tip categories by language. Each visible list or
 ''' combo has a hidden list filled in the same loop, so index N of one always matches index N of the
 ''' other. List1_1 holds RecordNo for List1, List2_1 holds RecordNumber for List2, lstCategory0
-''' holds CategoryNo for cboCategory0, and lstCategory1 holds RecordNumber for cboCategory1. Any
+''' holds RecordNumber for cboCategory0, and lstCategory1 holds RecordNumber for cboCategory1. Any
 ''' change that adds or removes an item in one list of a pair must do the same in the other.
 ''' </summary>
 Public Class frmCigarTips
@@ -42,7 +42,8 @@ Public Class frmCigarTips
             com1.ExecuteNonQuery()
         End If
 
-        Call LoadCigarTipsCategory()
+        ' Reread and relist, as a change of language does; the old dataset still held the deleted row.
+        Call cboLanguage2_SelectedIndexChanged(sender, e)
 
 
     End Sub
@@ -55,7 +56,7 @@ Public Class frmCigarTips
     Private Sub SelectAllCategory()
         'Fill the DataSet.
         Try
-            strSql = "SELECT * FROM CigarTipsCategory WHERE CStr(CategoryLanguage) = ?"
+            strSql = "SELECT * FROM CigarTipsCategory WHERE CStr(Language) = ?"
             strSql = strSql & " ORDER BY RecordNumber"
 
             dsCigarTipsCategory = New DataSet
@@ -116,7 +117,7 @@ Public Class frmCigarTips
 
         Dim objNewRow As DataRow
         objNewRow = objDataSet.Tables("CigarTipsCategory").NewRow()
-        objNewRow("CategoryLanguage") = Trim(cboLanguage2.Text)
+        objNewRow("Language") = Trim(cboLanguage2.Text)
         objNewRow("CategoryText") = "???"
 
         objDataSet.Tables("CigarTipsCategory").Rows.Add(objNewRow)
@@ -154,7 +155,7 @@ Public Class frmCigarTips
 
     ''' <summary>
     ''' Keeps tips in the cboLanguage0 language whose CategoryNo is non-zero and equals the
-    ''' CategoryNo of the first loaded category row. Returns False on any error, including when no
+    ''' RecordNumber of the first loaded category row. Returns False on any error, including when no
     ''' category row exists.
     ''' </summary>
     Private Function SelectTipCountry() As Boolean
@@ -164,9 +165,9 @@ Public Class frmCigarTips
             List1.Items.Clear()
             List1_1.Items.Clear()
             For x = 0 To dsCigarTips.Tables("CigarTips").Rows.Count - 1
-                If dsCigarTips.Tables("CigarTips").Rows(x).Item("TipLanguage").ToString = cboLanguage0.Text Then
+                If dsCigarTips.Tables("CigarTips").Rows(x).Item("Language").ToString = cboLanguage0.Text Then
                     If Not CLng(dsCigarTips.Tables("CigarTips").Rows(x).Item("CategoryNo")) = 0 Then
-                        If CLng(dsCigarTips.Tables("CigarTips").Rows(x).Item("CategoryNo")) = CLng(dsCigarTipsCategory.Tables("CigarTipsCategory").Rows(0).Item("CategoryNo")) Then
+                        If CLng(dsCigarTips.Tables("CigarTips").Rows(x).Item("CategoryNo")) = CLng(dsCigarTipsCategory.Tables("CigarTipsCategory").Rows(0).Item("RecordNumber")) Then
                             List1.Items.Add(dsCigarTips.Tables("CigarTips").Rows(x).Item("TipsName").ToString)
                             List1_1.Items.Add(CLng(dsCigarTips.Tables("CigarTips").Rows(x).Item("RecordNo")))
                         End If
@@ -231,7 +232,7 @@ Public Class frmCigarTips
         For x = 0 To dsCigarTipsCategory.Tables("CigarTipsCategory").Rows.Count - 1
             If Trim(dsCigarTipsCategory.Tables("CigarTipsCategory").Rows(x).Item("Language").ToString) = Trim(cboLanguage0.Text) Then
                 cboCategory0.Items.Add(dsCigarTipsCategory.Tables("CigarTipsCategory").Rows(x).Item("CategoryText").ToString)
-                lstCategory0.Items.Add(CLng(dsCigarTipsCategory.Tables("CigarTipsCategory").Rows(x).Item("CategoryNo")))
+                lstCategory0.Items.Add(CLng(dsCigarTipsCategory.Tables("CigarTipsCategory").Rows(x).Item("RecordNumber")))
                 cboCategory1.Items.Add(dsCigarTipsCategory.Tables("CigarTipsCategory").Rows(x).Item("CategoryText").ToString)
                 lstCategory1.Items.Add(CLng(dsCigarTipsCategory.Tables("CigarTipsCategory").Rows(x).Item("RecordNumber")))
             End If
@@ -391,6 +392,9 @@ Public Class frmCigarTips
                 End If
             End If
         Next x
+        dsMyRec = New DataSet
+        objDataAdaptor = New OleDbDataAdapter("SELECT * FROM MyRecord", ConCigars)
+        objDataAdaptor.Fill(dsMyRec, "MyRecord")
         cboLanguage0.Text = dsMyRec.Tables("MyRecord").Rows(0).Item("LanguageScreen").ToString
     End Sub
 
@@ -409,6 +413,8 @@ Public Class frmCigarTips
         End If
 
         Call LoadList1()
+        ' An empty list raises on index 0; On Error Resume Next absorbs it, as in cboLanguage0.
+        On Error Resume Next
         List1.SelectedIndex = 0
     End Sub
 
@@ -423,7 +429,6 @@ Public Class frmCigarTips
             .txtBody.Text = .txtBody.Text + vbCrLf + dsLanguage.Tables("Language").Rows(0).Item("Label4").ToString + " " + TextBox2.Text
             .txtBody.Text = .txtBody.Text + vbCrLf + dsLanguage.Tables("Language").Rows(0).Item("Label5").ToString
             .txtBody.Text = .txtBody.Text + vbCrLf + TextBox3.Text
-            .txtBody.Text = TextBox1.Text
             .Show()
         End With
 
@@ -445,7 +450,7 @@ Public Class frmCigarTips
 
         Dim objNewRow As DataRow
         objNewRow = objDataSet.Tables("CigarTips").NewRow()
-        objNewRow("TipLanguage") = Trim(cboLanguage0.Text)
+        objNewRow("Language") = Trim(cboLanguage0.Text)
         objNewRow("CategoryNo") = CLng(txtCatNo.Text)
         objNewRow("CategoryText") = cboCategory1.Text
         objNewRow("TipsName") = "???"
@@ -493,6 +498,8 @@ Public Class frmCigarTips
 
         LoadList2()
         LoadList1()
+        ' An empty list raises on index 0; On Error Resume Next absorbs it, as in cboLanguage0.
+        On Error Resume Next
         List1.SelectedIndex = 0
 
     End Sub
@@ -659,6 +666,8 @@ Public Class frmCigarTips
         List2_1.Items.Clear()
         Call SelectAllCategory()
         Call LoadList2()
+        ' An empty list raises on index 0; On Error Resume Next absorbs it, as in cboLanguage0.
+        On Error Resume Next
         List2.SelectedIndex = 0
     End Sub
 

@@ -114,6 +114,10 @@ Public Class frmMyCigars
         frmCountry.Show()
     End Sub
 
+    Private Sub mnuCigarTips_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCigarTips.Click
+        frmCigarTips.Show()
+    End Sub
+
     Private Sub mnuScreenText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuScreenText.Click
         frmScreenText.Show()
     End Sub
