@@ -14,7 +14,19 @@ CREATE TABLE MyRecord (
     Password TEXT,
     FirstName TEXT,
     LastName TEXT,
-    SMTPserver TEXT
+    SMTPserver TEXT,
+    Address1 TEXT,
+    Address2 TEXT,
+    PostalCode TEXT,
+    Town TEXT,
+    County TEXT,
+    Country TEXT,
+    PhoneNumber TEXT,
+    FaxNumber TEXT,
+    Currency TEXT,
+    SMTPlogin BOOLEAN NOT NULL ON CONFLICT REPLACE DEFAULT 0,
+    UserName TEXT,
+    SMTPport INTEGER NOT NULL ON CONFLICT REPLACE DEFAULT 25
 );
 
 CREATE TABLE FormSetUp (
@@ -29,7 +41,11 @@ CREATE TABLE FormSetUp (
     ButtonPictureName TEXT,
     ButtonPictureID INTEGER NOT NULL ON CONFLICT REPLACE DEFAULT 0,
     StatusStrip1PictureName TEXT,
-    StatusStrip1PictureID INTEGER NOT NULL ON CONFLICT REPLACE DEFAULT 0
+    StatusStrip1PictureID INTEGER NOT NULL ON CONFLICT REPLACE DEFAULT 0,
+    FormForegroundColor TEXT,
+    Menu1Color TEXT,
+    ToolStrip1Color TEXT,
+    Status1Color TEXT
 );
 
 CREATE TABLE ButtonPictures (
@@ -377,6 +393,12 @@ CREATE TABLE frmUpdate (
     MyHelp TEXT
 );
 
+CREATE TABLE frmUser (
+    RecID INTEGER PRIMARY KEY AUTOINCREMENT,
+    MyLanguage TEXT,
+    MyHelp TEXT
+);
+
 CREATE TABLE frmWriteToMe (
     RecID INTEGER PRIMARY KEY AUTOINCREMENT,
     MyLanguage TEXT,
@@ -389,8 +411,8 @@ INSERT INTO MyRecord (RecID, LanguageScreen, LanguagePrint, SMTPserver)
     VALUES (1, 'English', 'English', 'localhost');
 
 INSERT INTO FormSetUp (FormBackColor, FormTextForeColor, FrameForegroundColor, FrameBackgroundColor,
-        ButtonForeColor)
-    VALUES ('WhiteSmoke', 'Black', 'Black', 'WhiteSmoke', 'Black');
+        ButtonForeColor, FormForegroundColor, Menu1Color, ToolStrip1Color, Status1Color)
+    VALUES ('WhiteSmoke', 'Black', 'Black', 'WhiteSmoke', 'Black', 'Black', 'Black', 'Black', 'Black');
 
 INSERT INTO Supplier (SupplierEmailSysResponse, SupplierSMTPServer)
     VALUES ('supplier@localhost', 'localhost');
@@ -477,6 +499,9 @@ INSERT INTO frmUpdate (MyLanguage, Form, Label1, btnExit, btnDownload, MyHelp)
     VALUES ('English', 'Check for update',
         'This sub-system check''s for new versjon of the MyCigars_net program. If it finds a newer versjon, the user gets the option of downloading. Please follow instructions given.',
         '&Exit', '&Download ', '{\rtf1 Help for Check for update.}');
+
+INSERT INTO frmUser (MyLanguage, MyHelp)
+    VALUES ('English', '{\rtf1 Help for User Set-Up Information.}');
 
 INSERT INTO frmWriteToMe (MyLanguage, Form, Label1, btnSend)
     VALUES ('English', 'Write To Me',

@@ -6,9 +6,8 @@ Public Class frmHelp
     Private Sub frmHelp_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' Label1.Text names the table to read. Activated runs each time the form regains focus, so
         ' the help text is reloaded each time.
-        strSql = "SELECT * FROM " & Label1.Text & " WHERE CStr(MyLanguage) = ?"
+        strSql = "SELECT * FROM " & Label1.Text
         Dim dbComm As New OleDb.OleDbDataAdapter(strSql, ConLanguage)
-        dbComm.SelectCommand.Parameters.AddWithValue("@MyLanguage", m_FileExt)
         Dim dsMyLanguage As New DataSet
         dbComm.Fill(dsMyLanguage, "Language")
 
@@ -18,14 +17,14 @@ Public Class frmHelp
             ' its current text.
             For I As Integer = 0 To .Tables("Language").Rows.Count - 1
                 If .Tables("Language").Rows(I)("MyLanguage").ToString = m_FileExt Then
-                    Text1.Rtf = .Tables("Language").Rows(I)("MyHelp").Value
+                    Text1.Rtf = .Tables("Language").Rows(I)("MyHelp").ToString
                     Exit Sub
                 End If
             Next I
 
             For I As Integer = 0 To .Tables("Language").Rows.Count - 1
                 If .Tables("Language").Rows(I)("MyLanguage").ToString = "English" Then
-                    Text1.Rtf = .Tables("Language").Rows(I)("MyHelp").Value
+                    Text1.Rtf = .Tables("Language").Rows(I)("MyHelp").ToString
                     Exit Sub
                 End If
             Next I
@@ -41,8 +40,8 @@ Public Class frmHelp
         If dsFormSetup.Tables("FormSetUp").Rows.Count > 0 Then
             Dim rows As DataRow = dsFormSetup.Tables("FormSetUp").Rows(0)
             Dim MyForm, MyText As String
-            MyForm = rows("FormBackColor").Value
-            MyText = rows("FormTextForeColor").Value
+            MyForm = rows("FormBackColor").ToString
+            MyText = rows("FormTextForeColor").ToString
             Me.BackColor = SelectColors(MyForm)
             Label1.ForeColor = SelectColors(MyText)
             rows = Nothing
@@ -65,7 +64,7 @@ Public Class frmHelp
 
         With dsLanguage.Tables("Language").Rows(0)
 
-            Me.Text = .Item("Form").Value
+            Me.Text = .Item("Form").ToString
         End With
 
     End Sub

@@ -8,7 +8,7 @@ Public Class frmMyCigars
     Dim strSql As String
     Dim dsLanguage As DataSet
 
-    Private Sub ShowColors()
+    Public Sub ShowColors()
         strSql = "SELECT * FROM FormSetUp"
         Dim daShowColors As New OleDb.OleDbDataAdapter(strSql, ConCigars)
         Dim dsColor As New DataSet
@@ -120,6 +120,10 @@ Public Class frmMyCigars
 
     Private Sub mnuScreenText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuScreenText.Click
         frmScreenText.Show()
+    End Sub
+
+    Private Sub mnuUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUser.Click
+        frmUser.Show()
     End Sub
 
     Private Sub mnuTransferCigars_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTransferCigars.Click

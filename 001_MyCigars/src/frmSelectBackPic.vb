@@ -71,6 +71,9 @@ Public Class frmSelectBackPic
                 da.Dispose()
                 da = Nothing
 
+                'Show the button picture in the main form, from which the other forms take it
+                frmMyCigars.ShowColors()
+
             Case 3
 
                 frmUser.txtStatus1PictureName.Text = txtName.Text
@@ -89,6 +92,7 @@ Public Class frmSelectBackPic
                     .Item("StatusStrip1PictureID") = CLng(List1_1.SelectedItem) 'PictureID 
                 End With
                 Dim custCB As OleDbCommandBuilder = New OleDbCommandBuilder(da)
+                da.Update(ds, "FormSetUp")
 
                 'Show backpicture
                 frmUser.Status1.BackgroundImage = Picture1.Image
@@ -135,11 +139,11 @@ Public Class frmSelectBackPic
         da.Fill(ds, "ButtonPictures")
         ' If no row has this ID, Rows(0) throws.
         txtName.Text = ds.Tables("ButtonPictures").Rows(0).Item("PictureName").ToString()
-        ' An empty Picture field leaves the previous preview on screen.
-        If ds.Tables("ButtonPictures").Rows(0).Item("Picture").ToString = "" Then Exit Sub
+        ' An empty ButtonPicture field leaves the previous preview on screen.
+        If ds.Tables("ButtonPictures").Rows(0).Item("ButtonPicture").ToString = "" Then Exit Sub
         With ds.Tables("ButtonPictures").Rows(0)
-            If .Item("Picture").ToString = "" Then Picture1.Image = Nothing : Exit Sub
-            Dim data As Byte() = CType(.Item("Picture"), Byte())
+            If .Item("ButtonPicture").ToString = "" Then Picture1.Image = Nothing : Exit Sub
+            Dim data As Byte() = CType(.Item("ButtonPicture"), Byte())
             If data Is Nothing Then Me.Picture1.Image = Nothing : Exit Sub
             Dim ms As New System.IO.MemoryStream(data)
             Me.Picture1.Image = System.Drawing.Image.FromStream(ms)

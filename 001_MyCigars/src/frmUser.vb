@@ -11,7 +11,7 @@ Partial Public Class frmUser
 	Private strSql As String
 	Private dsButtonPictures As DataSet
 
-	Private Sub cmdImportPic_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub cmdImportPic_Click(sender As System.Object, e As System.EventArgs) Handles cmdImportPic.Click
 		Try
 			Dim SourcePicFileName As String
 			Dim filebytearray() As Byte
@@ -24,7 +24,7 @@ Partial Public Class frmUser
 
 				Picture3.Image = Bitmap.FromFile(.FileName)
 
-				SourcePicFileName = m_Path & "\" & "TempPicture.jpeg"
+				SourcePicFileName = IO.Path.Combine(m_Path, "TempPicture.jpeg")
 				' The picture is re-encoded as JPEG whatever its source format, so the bytes
 				' stored in ButtonPicture are always JPEG.
 				Picture3.Image.Save(SourcePicFileName, ImageFormat.Jpeg)
@@ -49,7 +49,7 @@ Partial Public Class frmUser
 				drButtonPicturesRow = dsButtonPictures.Tables("Pictures").NewRow
 
 				' The full path of the chosen file becomes the picture name.
-				drButtonPicturesRow("ButtonPictureName") = CMD1.FileName
+				drButtonPicturesRow("PictureName") = CMD1.FileName
 				drButtonPicturesRow("ButtonPicture") = filebytearray
 
 				dsButtonPictures.Tables("Pictures").Rows.Add(drButtonPicturesRow)
@@ -61,6 +61,10 @@ Partial Public Class frmUser
 				dsButtonPictures = Nothing
 				daButtonPictures.Dispose()
 				daButtonPictures = Nothing
+
+				' The list shows the new picture, selected.
+				LoadList3()
+				List3.SelectedItem = CMD1.FileName
 			End With
 
 		Catch ex As Exception
@@ -70,7 +74,7 @@ Partial Public Class frmUser
 
 	End Sub
 
-	Private Sub cmdDeleteBackPic_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub cmdDeleteBackPic_Click(sender As System.Object, e As System.EventArgs) Handles cmdDeleteBackPic.Click
 		Dim res As Integer = MessageBox.Show("Do you really want to delete this Screen Picture ?", Text, _
 				MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
 
@@ -87,13 +91,13 @@ Partial Public Class frmUser
 		End If
 	End Sub
 
-	Private Sub cmdCopyBackPic_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub cmdCopyBackPic_Click(sender As System.Object, e As System.EventArgs) Handles cmdCopyBackPic.Click
 		My.Computer.Clipboard.Clear()
 		' SetImage throws if Picture3 has no image.
 		My.Computer.Clipboard.SetImage(Me.Picture3.Image)
 	End Sub
 
-	Private Sub cmdPasteBackPic_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub cmdPasteBackPic_Click(sender As System.Object, e As System.EventArgs) Handles cmdPasteBackPic.Click
 		Dim stream As New MemoryStream
 
 		Try
@@ -104,7 +108,7 @@ Partial Public Class frmUser
 				End If
 
 				Picture3.Image = My.Computer.Clipboard.GetImage
-				Picture3.Image.Save(m_Path & "\" & "TempPicture.jpeg", ImageFormat.Jpeg)
+				Picture3.Image.Save(IO.Path.Combine(m_Path, "TempPicture.jpeg"), ImageFormat.Jpeg)
 				Dim NewPath = m_Path & "\" & "TempPicture.jpeg"
 
 				Dim fsImage As New IO.FileStream(NewPath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
@@ -140,7 +144,7 @@ Partial Public Class frmUser
 		End Try
 	End Sub
 
-	Private Sub cmdNewBackgroundPicRecord_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub cmdNewBackgroundPicRecord_Click(sender As System.Object, e As System.EventArgs) Handles cmdNewBackgroundPicRecord.Click
 		UpdatePictureRecords()
 		ClearPictureRecords()
 		' The flag is set after the fields are cleared, so the next name typed goes to a new row.
@@ -153,7 +157,7 @@ Partial Public Class frmUser
 		Picture3.Image = Nothing
 	End Sub
 
-	Private Sub cmdDeleteBackgroundPic_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub cmdDeleteBackgroundPic_Click(sender As System.Object, e As System.EventArgs) Handles cmdDeleteBackgroundPic.Click
 		Dim res As Integer = MessageBox.Show("Do you really want to delete this Screen Picture ?", Text, _
 				MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
 
@@ -235,6 +239,8 @@ Partial Public Class frmUser
 			daPictureComposite = New OleDbDataAdapter(strSql, ConCigars)
 			dsPictureComposite = New DataSet
 			daPictureComposite.Fill(dsPictureComposite, "Pictures")
+			' ShowPictureRecords reads the picture from here.
+			dsButtonPictures = dsPictureComposite
 
 			If dsPictureComposite.Tables("Pictures").Rows.Count > 0 Then
 				daPictureComposite.Dispose()
@@ -251,7 +257,7 @@ Partial Public Class frmUser
 		End Try
 	End Function
 
-	Private Sub List3_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+	Private Sub List3_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles List3.SelectedIndexChanged
 		UpdatePictureRecords()
 		ClearPictureRecords()
 		' List3_1 holds the ButtonPictureID for the name at the same index in List3. Both lists
@@ -289,7 +295,7 @@ Partial Public Class frmUser
 	End Sub
 
 	Private Sub ShowPictureRecords()
-		txtBackPictureName.Text = dsButtonPictures.Tables("Pictures").Rows(0)("ButtonPictureName").ToString & ""
+		txtBackPictureName.Text = dsButtonPictures.Tables("Pictures").Rows(0)("PictureName").ToString & ""
 
 		If dsButtonPictures.Tables("Pictures").Rows(0)("ButtonPicture") IsNot DBNull.Value Then
 			Dim imdata() As Byte
@@ -317,7 +323,7 @@ Partial Public Class frmUser
 	''' Only when m_NewRecord is set does leaving the name box insert a row, and that row holds only
 	''' the trimmed name. A picture can be added to it later through paste, which updates by ID.
 	''' </summary>
-	Private Sub txtBackPictureName_LostFocus(sender As System.Object, e As System.EventArgs)
+	Private Sub txtBackPictureName_LostFocus(sender As System.Object, e As System.EventArgs) Handles txtBackPictureName.LostFocus
 		If m_NewRecord Then
 			strSql = "SELECT * FROM ButtonPictures"
 			Dim daPictures As OleDbDataAdapter
@@ -340,6 +346,8 @@ Partial Public Class frmUser
 			daPictures = New OleDbDataAdapter(strSql, ConCigars)
 			daPictures.Fill(dsPictures, "Pictures")
 
+			List3.Items.Clear()
+			List3_1.Items.Clear()
 			Dim iRow As Integer
 			For iRow = 0 To dsPictures.Tables("Pictures").Rows.Count - 1
 				List3.Items.Add(dsPictures.Tables("Pictures").Rows(iRow)("Picturename").ToString)
@@ -351,6 +359,247 @@ Partial Public Class frmUser
 			List3.SelectedIndex = List3.Items.Count - 1
 			m_NewRecord = False
 		End If
+	End Sub
+
+	''' <summary>
+	''' Saves the name typed for the picture shown. The lists still point at that picture when another
+	''' is chosen; with none chosen there is nothing to save.
+	''' </summary>
+	Private Sub UpdatePictureRecords()
+		If List3_1.SelectedIndex < 0 Then Exit Sub
+		Dim myCommand As New OleDbCommand("UPDATE ButtonPictures SET PictureName = ? WHERE ButtonPictureID = ?", ConCigars)
+		myCommand.Parameters.AddWithValue("@PictureName", Trim(txtBackPictureName.Text))
+		myCommand.Parameters.AddWithValue("@ButtonPictureID", CLng(List3_1.SelectedItem))
+		myCommand.ExecuteNonQuery()
+	End Sub
+
+	Private Sub frmUser_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+		Try
+			LoadColors()
+			LoadCountryList("CountryLanguage", cboLanguageScreen, cboLanguagePrint)
+			LoadCountryList("Currency", cboCurrency)
+			ShowSettings()
+			LoadList3()
+		Catch ex As Exception
+			MsgBox(ex.Message, MsgBoxStyle.Information, "")
+			Err.Clear()
+			Me.Close()
+		End Try
+	End Sub
+
+	Private Sub frmUser_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+		' Closing goes on whatever fails, also when the main window and its connections are gone.
+		On Error Resume Next
+		UpdatePictureRecords()
+		UpdateSettings()
+		' The main window shows the new colours at once.
+		frmMyCigars.ShowColors()
+	End Sub
+
+	Private Sub btnHelp_Click(sender As System.Object, e As System.EventArgs) Handles btnHelp.Click
+		With frmHelp
+			.Label1.Text = "frmUser"
+			.Show()
+		End With
+	End Sub
+
+	Private Sub LoadColors()
+		For Each strColor As String In [Enum].GetNames(GetType(KnownColor))
+			For Each cboColor As ComboBox In New ComboBox() {cboMenu1Color, cboToolStrip1Color, cboFormBackColor, cboFormForegroundColor, _
+					cboFrameBackgroundColor, cboFrameForegroundColor, cboTextForeColor, cboButtonForeColor, cboStatus1Color}
+				cboColor.Items.Add(strColor)
+			Next
+		Next
+	End Sub
+
+	''' <summary>
+	''' Each value of a Country column once (languages, currencies): ORDER BY puts equal values next
+	''' to each other.
+	''' </summary>
+	Private Sub LoadCountryList(ByVal strColumn As String, ByVal ParamArray cboList() As ComboBox)
+		Dim strRecord As String = ""
+		strSql = "SELECT * FROM Country ORDER BY " & strColumn
+		Dim daCountry As New OleDbDataAdapter(strSql, ConCigars)
+		Dim dsCountry As New DataSet
+		daCountry.Fill(dsCountry, "Country")
+		For Each drCountry As DataRow In dsCountry.Tables("Country").Rows
+			If drCountry(strColumn).ToString <> "" And drCountry(strColumn).ToString <> strRecord Then
+				strRecord = drCountry(strColumn).ToString
+				For Each cboCountry As ComboBox In cboList
+					cboCountry.Items.Add(strRecord)
+				Next
+			End If
+		Next
+	End Sub
+
+	''' <summary>
+	''' MyRecord row 1 and the FormSetUp row in the fields. A colour shown in its combo colours its
+	''' part of the preview through the combo's SelectedIndexChanged.
+	''' </summary>
+	Private Sub ShowSettings()
+		strSql = "SELECT * FROM MyRecord WHERE RecID = ?"
+		Dim daSettings As New OleDbDataAdapter(strSql, ConCigars)
+		daSettings.SelectCommand.Parameters.AddWithValue("@RecID", 1)
+		dsMyRec = New DataSet
+		daSettings.Fill(dsMyRec, "MyRecord")
+		With dsMyRec.Tables("MyRecord").Rows(0)
+			Text0.Text = .Item("FirstName").ToString
+			Text1.Text = .Item("LastName").ToString
+			Text2.Text = .Item("Address1").ToString
+			Text3.Text = .Item("Address2").ToString
+			Text4.Text = .Item("PostalCode").ToString
+			Text5.Text = .Item("Town").ToString
+			Text19.Text = .Item("County").ToString
+			Text6.Text = .Item("Country").ToString
+			Text7.Text = .Item("PhoneNumber").ToString
+			Text8.Text = .Item("FaxNumber").ToString
+			cboLanguageScreen.Text = .Item("LanguageScreen").ToString
+			cboLanguagePrint.Text = .Item("LanguagePrint").ToString
+			cboCurrency.Text = .Item("Currency").ToString
+			Check1.Checked = CBool(.Item("UseWord"))
+			Check5.Checked = CBool(.Item("UseWordView"))
+			Text9.Text = .Item("MailAdresse").ToString
+			Text10.Text = .Item("SMTPserver").ToString
+			Check4.Checked = CBool(.Item("SMTPlogin"))
+			Text16.Text = .Item("UserName").ToString
+			Text17.Text = .Item("Password").ToString
+			Text18.Text = .Item("SMTPport").ToString
+		End With
+
+		strSql = "SELECT * FROM FormSetUp"
+		daSettings = New OleDbDataAdapter(strSql, ConCigars)
+		daSettings.Fill(dsMyRec, "FormSetUp")
+		With dsMyRec.Tables("FormSetUp").Rows(0)
+			cboMenu1Color.Text = .Item("Menu1Color").ToString
+			cboToolStrip1Color.Text = .Item("ToolStrip1Color").ToString
+			cboFormBackColor.Text = .Item("FormBackColor").ToString
+			cboFormForegroundColor.Text = .Item("FormForegroundColor").ToString
+			cboFrameBackgroundColor.Text = .Item("FrameBackgroundColor").ToString
+			cboFrameForegroundColor.Text = .Item("FrameForegroundColor").ToString
+			cboTextForeColor.Text = .Item("FormTextForeColor").ToString
+			cboButtonForeColor.Text = .Item("ButtonForeColor").ToString
+			cboStatus1Color.Text = .Item("Status1Color").ToString
+			txtToolStrip1BackPic.Text = .Item("ToolStrip1PictureName").ToString
+			txtToolStrip1BackPicID.Text = .Item("ToolStrip1PictureID").ToString
+			txtButtonPictureName.Text = .Item("ButtonPictureName").ToString
+			txtButtonPictureID.Text = .Item("ButtonPictureID").ToString
+			txtStatus1PictureName.Text = .Item("StatusStrip1PictureName").ToString
+			txtStatus1PictureID.Text = .Item("StatusStrip1PictureID").ToString
+		End With
+		FilesToolStripMenuItem.ForeColor = SelectColors(cboMenu1Color.Text)
+		For Each tsItem As ToolStripItem In ToolStrip1.Items
+			tsItem.ForeColor = SelectColors(cboToolStrip1Color.Text)
+		Next
+		cmdButtonSetUp.BackgroundImage = frmMyCigars.picButtonBackPicture.Image
+	End Sub
+
+	''' <summary>
+	''' The fields back into MyRecord row 1 and the FormSetUp row, both read again first, since
+	''' frmSelectBackPic writes FormSetUp while this form is open.
+	''' </summary>
+	Private Sub UpdateSettings()
+		strSql = "SELECT * FROM MyRecord WHERE RecID = ?"
+		Dim da As New OleDbDataAdapter(strSql, ConCigars)
+		da.SelectCommand.Parameters.AddWithValue("@RecID", 1)
+		Dim ds As New DataSet
+		da.MissingSchemaAction = MissingSchemaAction.AddWithKey
+		da.Fill(ds, "MyRecord")
+		With ds.Tables("MyRecord").Rows(0)
+			.Item("FirstName") = Text0.Text
+			.Item("LastName") = Text1.Text
+			.Item("Address1") = Text2.Text
+			.Item("Address2") = Text3.Text
+			.Item("PostalCode") = Text4.Text
+			.Item("Town") = Text5.Text
+			.Item("County") = Text19.Text
+			.Item("Country") = Text6.Text
+			.Item("PhoneNumber") = Text7.Text
+			.Item("FaxNumber") = Text8.Text
+			.Item("LanguageScreen") = cboLanguageScreen.Text
+			.Item("LanguagePrint") = cboLanguagePrint.Text
+			.Item("Currency") = cboCurrency.Text
+			.Item("UseWord") = Check1.Checked
+			.Item("UseWordView") = Check5.Checked
+			.Item("MailAdresse") = Text9.Text
+			.Item("SMTPserver") = Text10.Text
+			.Item("SMTPlogin") = Check4.Checked
+			.Item("UserName") = Text16.Text
+			.Item("Password") = Text17.Text
+			.Item("SMTPport") = Val(Text18.Text)
+		End With
+		Dim cbMyRecord As New OleDbCommandBuilder(da)
+		da.Update(ds, "MyRecord")
+
+		strSql = "SELECT * FROM FormSetUp"
+		da = New OleDbDataAdapter(strSql, ConCigars)
+		da.MissingSchemaAction = MissingSchemaAction.AddWithKey
+		da.Fill(ds, "FormSetUp")
+		With ds.Tables("FormSetUp").Rows(0)
+			.Item("Menu1Color") = cboMenu1Color.Text
+			.Item("ToolStrip1Color") = cboToolStrip1Color.Text
+			.Item("FormBackColor") = cboFormBackColor.Text
+			.Item("FormForegroundColor") = cboFormForegroundColor.Text
+			.Item("FrameBackgroundColor") = cboFrameBackgroundColor.Text
+			.Item("FrameForegroundColor") = cboFrameForegroundColor.Text
+			.Item("FormTextForeColor") = cboTextForeColor.Text
+			.Item("ButtonForeColor") = cboButtonForeColor.Text
+			.Item("Status1Color") = cboStatus1Color.Text
+			.Item("ToolStrip1PictureName") = txtToolStrip1BackPic.Text
+			.Item("ToolStrip1PictureID") = Val(txtToolStrip1BackPicID.Text)
+			.Item("ButtonPictureName") = txtButtonPictureName.Text
+			.Item("ButtonPictureID") = Val(txtButtonPictureID.Text)
+			.Item("StatusStrip1PictureName") = txtStatus1PictureName.Text
+			.Item("StatusStrip1PictureID") = Val(txtStatus1PictureID.Text)
+		End With
+		Dim cbFormSetUp As New OleDbCommandBuilder(da)
+		da.Update(ds, "FormSetUp")
+	End Sub
+
+	Private Sub cboLanguageScreen_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboLanguageScreen.SelectedIndexChanged
+		' The chosen language is the screen language at once, and the main window shows it.
+		m_FileExt = cboLanguageScreen.Text
+		frmMyCigars.ReadText()
+	End Sub
+
+	Private Sub cboFormBackColor_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboFormBackColor.SelectedIndexChanged
+		Panel1.BackColor = SelectColors(cboFormBackColor.Text)
+	End Sub
+
+	Private Sub cboFormForegroundColor_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboFormForegroundColor.SelectedIndexChanged
+		Panel1.ForeColor = SelectColors(cboFormForegroundColor.Text)
+	End Sub
+
+	Private Sub cboFrameBackgroundColor_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboFrameBackgroundColor.SelectedIndexChanged
+		Frame4.BackColor = SelectColors(cboFrameBackgroundColor.Text)
+	End Sub
+
+	Private Sub cboFrameForegroundColor_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboFrameForegroundColor.SelectedIndexChanged
+		Frame4.ForeColor = SelectColors(cboFrameForegroundColor.Text)
+	End Sub
+
+	Private Sub cboTextForeColor_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboTextForeColor.SelectedIndexChanged
+		Label64.ForeColor = SelectColors(cboTextForeColor.Text)
+	End Sub
+
+	Private Sub cboStatus1Color_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboStatus1Color.SelectedIndexChanged
+		ToolStripStatusLabel1.ForeColor = SelectColors(cboStatus1Color.Text)
+		ToolStripStatusLabel2.ForeColor = SelectColors(cboStatus1Color.Text)
+	End Sub
+
+	Private Sub cmdLoadToolStrip1BackPic_Click(sender As System.Object, e As System.EventArgs) Handles cmdLoadToolStrip1BackPic.Click
+		' frmSelectBackPic's txtField names the target: 1 the toolstrip, 2 the buttons, 3 the status bar.
+		frmSelectBackPic.txtField.Text = "1"
+		frmSelectBackPic.Show()
+	End Sub
+
+	Private Sub cmdLoadButtonPicture_Click(sender As System.Object, e As System.EventArgs) Handles cmdLoadButtonPicture.Click
+		frmSelectBackPic.txtField.Text = "2"
+		frmSelectBackPic.Show()
+	End Sub
+
+	Private Sub cmdLoadStatus1Picture_Click(sender As System.Object, e As System.EventArgs) Handles cmdLoadStatus1Picture.Click
+		frmSelectBackPic.txtField.Text = "3"
+		frmSelectBackPic.Show()
 	End Sub
 
 End Class
