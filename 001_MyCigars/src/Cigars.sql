@@ -170,7 +170,11 @@ CREATE TABLE InternetLinks (
     LinkLanguage TEXT,
     LinkFavourite BOOLEAN NOT NULL ON CONFLICT REPLACE DEFAULT 0,
     LinkInDatabase TEXT,
-    LinkLastUsed TEXT
+    LinkLastUsed TEXT,
+    LinkNote TEXT,
+    LinkUserName TEXT,
+    LinkPassword TEXT,
+    LinkOwnBrowser BOOLEAN NOT NULL ON CONFLICT REPLACE DEFAULT 0
 );
 
 CREATE TABLE frmCigarBrand (

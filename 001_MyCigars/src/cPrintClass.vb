@@ -223,6 +223,17 @@ Public Class cPrintClass
 				Page.Height = _Paper.PageSettings.PrintableArea.Height
 				Page.Bottom = _Paper.PageSettings.PrintableArea.Bottom
 			End If
+			' Mono leaves PrintableArea empty, and its printer graphics draws text in points (1/72
+			' inch) whatever PageUnit says. There the graphics is set to points (so lines agree with
+			' the text) and the margin bounds (1/100 inch) stand in, turned into points. Width and
+			' Height are used below as the right and bottom edges (PrintableArea starts near 0), so
+			' they take the right and bottom.
+			If _Paper.PageSettings.PrintableArea.IsEmpty Then
+				_Paper.Graphics.PageUnit = GraphicsUnit.Point
+				Page.Top = _Paper.MarginBounds.Top * 0.72F : Page.Left = _Paper.MarginBounds.Left * 0.72F
+				Page.Right = _Paper.MarginBounds.Right * 0.72F : Page.Width = Page.Right
+				Page.Bottom = _Paper.MarginBounds.Bottom * 0.72F : Page.Height = Page.Bottom
+			End If
 
 			mCX = Page.Left : mCY = Page.Top
 

@@ -69,6 +69,7 @@ Partial Public Class frmInternetLinks
                 ' The last-used date is stamped before the page opens, as a short date string in
                 ' the current culture. It is saved even if opening the page fails afterwards.
                 dRow("LinkLastUsed") = Now.ToShortDateString()
+                Text1_6.Text = dRow("LinkLastUsed").ToString()
 
                 ' cb is never read, but creating it attaches generated UPDATE, INSERT and DELETE
                 ' commands to da. Without it da.Update throws for the changed row. The builder can
@@ -103,11 +104,12 @@ Partial Public Class frmInternetLinks
                 frmWeb.Show()
             Else
                 If Len(Text1_1.Text) <> 0 Then
-                    ' Process.Start with a URL as FileName goes through the shell in .NET
-                    ' Framework, so the system's default browser opens it. An empty address opens
-                    ' nothing.
+                    ' Mono cannot hand a URL to the shell as FileName ("Cannot find the specified
+                    ' file"), so xdg-open passes it to the system's default browser. An empty
+                    ' address opens nothing.
                     Dim MyHyperProcess As New Process()
-                    MyHyperProcess.StartInfo.FileName = Text1_1.Text
+                    MyHyperProcess.StartInfo.FileName = "xdg-open"
+                    MyHyperProcess.StartInfo.Arguments = Chr(34) & Text1_1.Text & Chr(34)
                     MyHyperProcess.Start()
                 End If
             End If
@@ -122,14 +124,14 @@ Partial Public Class frmInternetLinks
     Private Sub LoadMyRec()
 
         Try
-            strSql = "SELECT * from MyRec"
+            strSql = "SELECT * from MyRecord"
             Dim da As New OleDbDataAdapter(strSql, ConCigars)
             dsMyRec = New DataSet
-            ' The table is named "MyRecord" in the dataset although the database table is MyRec,
-            ' and every reader uses that name.
+            ' The table is named "MyRecord" in the dataset as in the database, and every reader
+            ' uses that name.
             da.Fill(dsMyRec, "MyRecord")
         Catch ex As Exception
-            ' Errors only go to debug output. Callers read Rows(0) directly, so MyRec must hold at
+            ' Errors only go to debug output. Callers read Rows(0) directly, so MyRecord must hold at
             ' least one row.
             Debug.Print(Err.Number & vbNewLine & ex.Message & vbNewLine & ex.StackTrace & " - frmMyCigars: LoadMyRece")
         End Try
@@ -230,7 +232,7 @@ Partial Public Class frmInternetLinks
 
 
             dRow = ds.Tables("InternetType").NewRow()
-            dRow("GroupID") = CLng(lstGroup_1.SelectedItem)
+            dRow("GroupNumber") = CLng(lstGroup_1.SelectedItem)
             dRow("TypeTextEnglish") = Trim(txtType_0.Text)
             dRow("TypeTextYourLanguage") = Trim(txtType_1.Text)
             ds.Tables("InternetType").Rows.Add(dRow)
@@ -248,6 +250,8 @@ Partial Public Class frmInternetLinks
             List1.Items.Clear()
             lstType0.Items.Clear()
             lstType1.Items.Clear()
+            lstType.Items.Clear()
+            lstType_1.Items.Clear()
 
             For intCounter = 0 To ds.Tables("InternetType").Rows.Count - 1
                 ' m_FileExt decides which text column is shown: "English" uses the English texts,
@@ -263,6 +267,12 @@ Partial Public Class frmInternetLinks
                     Me.lstType0.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
                     Me.cboType_1.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextYourLanguage").ToString() & "" & "")
                     Me.lstType1.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
+                End If
+                ' lstType lists the types of the group chosen in lstGroup, with their TypeIDs in
+                ' lstType_1, so the new type is its last item.
+                If CLng(ds.Tables("InternetType").Rows(intCounter)("GroupNumber")) = CLng(lstGroup_1.SelectedItem) Then
+                    Me.lstType.Items.Add(Me.cboType_0.Items(intCounter))
+                    Me.lstType_1.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
                 End If
             Next intCounter
 
@@ -322,6 +332,8 @@ Partial Public Class frmInternetLinks
             List1.Items.Clear()
             lstType0.Items.Clear()
             lstType1.Items.Clear()
+            lstType.Items.Clear()
+            lstType_1.Items.Clear()
 
             For intCounter = 0 To ds.Tables("InternetType").Rows.Count - 1
                 ' Each TypeID is added at the same index as its text, keeping the combos and the
@@ -336,6 +348,12 @@ Partial Public Class frmInternetLinks
                     Me.lstType0.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
                     Me.cboType_1.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextYourLanguage").ToString() & "" & "")
                     Me.lstType1.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
+                End If
+                ' lstType lists the types of the group chosen in lstGroup, with their TypeIDs in
+                ' lstType_1, so the new type is its last item.
+                If CLng(ds.Tables("InternetType").Rows(intCounter)("GroupNumber")) = CLng(lstGroup_1.SelectedItem) Then
+                    Me.lstType.Items.Add(Me.cboType_0.Items(intCounter))
+                    Me.lstType_1.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
                 End If
             Next intCounter
 
@@ -575,8 +593,10 @@ Partial Public Class frmInternetLinks
 
     End Sub
 
-    Private Sub cboType_0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboType_0.Click
+    Private Sub cboType_0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboType_0.Click, cboType_0.SelectedIndexChanged
 
+        ' lstType0 holds the TypeIDs at the same indexes as the texts in cboType_0.
+        lstType0.SelectedIndex = cboType_0.SelectedIndex
         ' The list is emptied first so it stays empty when no link matches.
         Me.List1.Items.Clear()
 
@@ -607,6 +627,8 @@ Partial Public Class frmInternetLinks
 
     Private Sub btnNewType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewType.Click
 
+        ' The shown type is saved before its texts are typed over for the new one.
+        UpdateType()
         boolNewRecord = True
 
         txtType_0.Focus()
@@ -615,6 +637,8 @@ Partial Public Class frmInternetLinks
 
     Private Sub btnNewGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewGroup.Click
 
+        ' The shown group is saved before its texts are typed over for the new one.
+        UpdateGroup()
         boolNewRecord = True
 
         txtGroup_0.Focus()
@@ -692,7 +716,7 @@ Partial Public Class frmInternetLinks
 
     End Sub
 
-    Private Sub btnConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConnect.Click
+    Private Sub btnConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConnect.Click, btnOpenWeb.Click
 
         SiteConnect()
 
@@ -742,6 +766,8 @@ Partial Public Class frmInternetLinks
         '*******************************************
         '***** Show the Links                  *****
         '*******************************************
+        ' The list is emptied first so the deleted link does not stay in it when no link matches.
+        Me.List1.Items.Clear()
         If SelectLinks() Then
             LoadList1()
             List1.SelectedIndex = 0
@@ -750,8 +776,8 @@ Partial Public Class frmInternetLinks
     End Sub
 
     ''' <summary>
-    ''' This returns True only when the group selected through lstGroup_1 exists. Any error counts
-    ''' as not found.
+    ''' This returns True only when the group selected through lstGroup_1 exists, and keeps its row
+    ''' in dsInternetGroup. Any error counts as not found.
     ''' </summary>
     Private Function SelectGroup() As Boolean
 
@@ -766,6 +792,7 @@ Partial Public Class frmInternetLinks
             Dim ds As New DataSet
             da = New OleDbDataAdapter(strSql, ConCigars)
             da.Fill(ds, "InternetGroup")
+            dsInternetGroup = ds
             If ds.Tables("InternetGroup").Rows.Count > 0 Then
                 Return True
             Else
@@ -776,5 +803,181 @@ Partial Public Class frmInternetLinks
         End Try
 
     End Function
+
+    Private Sub List1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles List1.SelectedIndexChanged
+
+        On Error Resume Next
+        ' The fields still belong to the link that List1_1 points at, so they are saved first.
+        UpdateLinks()
+        ClearLinks()
+        ' List1_1 holds the LinkIDs at the same indexes as the names in List1.
+        List1_1.SelectedIndex = List1.SelectedIndex
+
+        If SelectThisLink() Then
+            With dsInternetLinks.Tables("InternetLinks").Rows(0)
+                Text1_0.Text = .Item("LinkName").ToString
+                Text1_1.Text = .Item("LinkHyper").ToString
+                Text1_2.Text = .Item("LinkNote").ToString
+                Text1_3.Text = .Item("LinkUserName").ToString
+                Text1_4.Text = .Item("LinkPassword").ToString
+                Text1_5.Text = .Item("LinkInDatabase").ToString
+                Text1_6.Text = .Item("LinkLastUsed").ToString
+                Check1.Checked = CBool(.Item("LinkFavourite"))
+                Check2.Checked = CBool(.Item("LinkOwnBrowser"))
+                ' The group and type combos are found through their ID lists; -1 when not listed.
+                cboGroup_1.SelectedIndex = ListGroup1.Items.IndexOf(CLng(.Item("LinkGroupID")))
+                cboType_1.SelectedIndex = lstType1.Items.IndexOf(CLng(.Item("LinkTypeID")))
+                cboLanguage_1.Text = .Item("LinkLanguage").ToString
+                cboCountry_1.Text = .Item("LinkCountry").ToString
+            End With
+        End If
+
+    End Sub
+
+    Private Sub cboGroup_0_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboGroup_0.SelectedIndexChanged
+
+        ' The shown type is saved before the type list is loaded again.
+        UpdateType()
+        txtType_0.Text = ""
+        txtType_1.Text = ""
+        ' listGroup0 holds the GroupNumbers at the same indexes as the texts in cboGroup_0.
+        listGroup0.SelectedIndex = cboGroup_0.SelectedIndex
+
+        '*******************************************
+        '***** Load the Types and Links        *****
+        '*******************************************
+        LoadType()
+        If SelectLinksWoType() Then
+            LoadList1()
+            List1.SelectedIndex = 0
+        End If
+
+    End Sub
+
+    Private Sub cboGroup_1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboGroup_1.SelectedIndexChanged
+
+        ListGroup1.SelectedIndex = cboGroup_1.SelectedIndex
+
+    End Sub
+
+    Private Sub cboType_1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboType_1.SelectedIndexChanged
+
+        lstType1.SelectedIndex = cboType_1.SelectedIndex
+
+    End Sub
+
+    Private Sub lstGroup_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstGroup.SelectedIndexChanged
+
+        On Error Resume Next
+        ' The texts still belong to the group that lstGroup_1 points at, so they are saved first.
+        UpdateGroup()
+        txtGroup_0.Text = ""
+        txtGroup_1.Text = ""
+        lstGroup_1.SelectedIndex = lstGroup.SelectedIndex
+
+        If SelectGroup() Then
+            txtGroup_0.Text = dsInternetGroup.Tables("InternetGroup").Rows(0)("GroupTextEnglish").ToString
+            txtGroup_1.Text = dsInternetGroup.Tables("InternetGroup").Rows(0)("GroupTextYourLanguage").ToString
+        End If
+        ' The chosen group is also the one whose types and links are loaded.
+        cboGroup_0.SelectedIndex = lstGroup.SelectedIndex
+
+    End Sub
+
+    Private Sub lstType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstType.SelectedIndexChanged, lstType.Click
+
+        On Error Resume Next
+        ' The texts still belong to the type that lstType_1 points at, so they are saved first.
+        UpdateType()
+        txtType_0.Text = ""
+        txtType_1.Text = ""
+        lstType_1.SelectedIndex = lstType.SelectedIndex
+
+        strSql = "SELECT * FROM InternetType WHERE CLng(TypeID) = ?"
+        Dim da As New OleDbDataAdapter(strSql, ConCigars)
+        da.SelectCommand.Parameters.AddWithValue("?", CLng(lstType_1.SelectedItem))
+        Dim ds As New DataSet
+        da.Fill(ds, "InternetType")
+        If ds.Tables("InternetType").Rows.Count > 0 Then
+            txtType_0.Text = ds.Tables("InternetType").Rows(0)("TypeTextEnglish").ToString
+            txtType_1.Text = ds.Tables("InternetType").Rows(0)("TypeTextYourLanguage").ToString
+        End If
+
+    End Sub
+
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+
+        ' Shows the print options, or hides them again.
+        Frame7.Visible = Not Frame7.Visible
+
+    End Sub
+
+    Private Sub btnStartPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStartPrint.Click
+
+        Dim da As OleDbDataAdapter
+
+        ' The shown link is saved first, so the print holds what the screen shows.
+        UpdateLinks()
+        Frame7.Visible = False
+
+        '*******************************************
+        '***** SELECT the Links to print       *****
+        '*******************************************
+        ' The shown link, or every listed link in the order of the list.
+        dsInternetLinks = New DataSet
+        For i As Integer = 0 To List1_1.Items.Count - 1
+            If radPrintAll.Checked Or i = List1_1.SelectedIndex Then
+                strSql = "SELECT * FROM InternetLinks WHERE CLng(LinkID) = ?"
+                da = New OleDbDataAdapter(strSql, ConCigars)
+                da.SelectCommand.Parameters.AddWithValue("?", CLng(List1_1.Items(i)))
+                da.Fill(dsInternetLinks, "InternetLinks")
+            End If
+        Next i
+        If dsInternetLinks.Tables("InternetLinks") Is Nothing Then
+            Exit Sub
+        End If
+
+        If chckWord.Checked Then
+            PrintWord()
+        Else
+            ' iReport is the next link to print; mPD_PrintPage goes on from it page by page.
+            iReport = 0
+            cPrint.pStartDoc()
+            If chckDefault.Checked Then
+                mPD.Print()
+            Else
+                Dim dlgPrint As New PrintDialog
+                dlgPrint.Document = mPD
+                If dlgPrint.ShowDialog() = DialogResult.OK Then
+                    mPD.Print()
+                End If
+            End If
+        End If
+
+    End Sub
+
+    Private Sub mPD_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles mPD.PrintPage
+
+        cPrint.PrintPage = e
+        cPrint.pHeader(Me.Text, "Pg. " & cPrint.PageNumber)
+
+        Do While iReport < dsInternetLinks.Tables("InternetLinks").Rows.Count
+            ' A link starts on the next page when this one has no room left for it.
+            If cPrint.pEndOfPage() Then
+                cPrint.pNewPage()
+                Exit Sub
+            End If
+            With dsInternetLinks.Tables("InternetLinks").Rows(iReport)
+                cPrint.pPrint(Label11.Text & " " & .Item("LinkName").ToString)
+                cPrint.pPrint(Label12.Text & " " & .Item("LinkHyper").ToString)
+                cPrint.pPrint(Label15.Text & " " & .Item("LinkNote").ToString)
+                cPrint.pPrint()
+            End With
+            iReport = iReport + 1
+        Loop
+
+        cPrint.pEndDoc()
+
+    End Sub
 
 End Class

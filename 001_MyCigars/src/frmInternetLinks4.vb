@@ -1,6 +1,7 @@
 Imports System.Data.OleDb
 Imports System.Math
 Imports System.Drawing.Printing
+Imports Microsoft.Office.Interop
 Partial Public Class frmInternetLinks
     Inherits System.Windows.Forms.Form
 
@@ -21,8 +22,15 @@ Partial Public Class frmInternetLinks
         ListGroup1.Items.Clear()
         lstGroup.Items.Clear()
         lstGroup_1.Items.Clear()
+        ' Under Mono clearing the items leaves the combo's text, so it is emptied too.
+        cboGroup_0.Text = ""
         Dim i As Integer
         Dim iLast As Integer
+
+        strSql = "SELECT * FROM InternetGroup ORDER BY GroupNumber"
+        dsInternetGroup = New DataSet
+        Dim oAdapt As New OleDbDataAdapter(strSql, ConCigars)
+        oAdapt.Fill(dsInternetGroup, "InternetGroup")
 
         ' Make upper limit equal to last record in the array
         iLast = dsInternetGroup.Tables("InternetGroup").Rows.Count - 1
@@ -103,8 +111,8 @@ Partial Public Class frmInternetLinks
         End If
     End Sub
     ''' <summary>
-    ''' Returns True when every type was added. It returns False when an error was caught and its
-    ''' message shown.
+    ''' Loads the types of the group chosen in cboGroup_0 (through SelectType). Returns True when
+    ''' every type was added. It returns False when an error was caught and its message shown.
     ''' </summary>
     Private Function LoadType() As Boolean
         ' Load the comboboxes and list boxes with the link types
@@ -113,11 +121,16 @@ Partial Public Class frmInternetLinks
         List1.Items.Clear()
         lstType0.Items.Clear()
         lstType1.Items.Clear()
+        lstType.Items.Clear()
+        lstType_1.Items.Clear()
+        ' Under Mono clearing the items leaves the combo's text, so it is emptied too.
+        cboType_0.Text = ""
 
         Dim i As Integer
         Dim iLast As Integer
 
         Try
+            SelectType()
             ' Make upper limit equal to last record in the array
             iLast = dsInternetType.Tables("InternetType").Rows.Count - 1
 
@@ -130,11 +143,15 @@ Partial Public Class frmInternetLinks
                     lstType0.Items.Add(CLng(dsInternetType.Tables("InternetType").Rows(i).Item("TypeID")))
                     cboType_1.Items.Add(dsInternetType.Tables("InternetType").Rows(i).Item("TypeTextEnglish").ToString & "")
                     lstType1.Items.Add(CLng(dsInternetType.Tables("InternetType").Rows(i).Item("TypeID")))
+                    lstType.Items.Add(dsInternetType.Tables("InternetType").Rows(i).Item("TypeTextEnglish").ToString & "")
+                    lstType_1.Items.Add(CLng(dsInternetType.Tables("InternetType").Rows(i).Item("TypeID")))
                 Else
                     cboType_0.Items.Add(dsInternetType.Tables("InternetType").Rows(i).Item("TypeTextYourLanguage").ToString & "")
                     lstType0.Items.Add(CLng(dsInternetType.Tables("InternetType").Rows(i).Item("TypeID")))
                     cboType_1.Items.Add(dsInternetType.Tables("InternetType").Rows(i).Item("TypeTextYourLanguage").ToString & "")
                     lstType1.Items.Add(CLng(dsInternetType.Tables("InternetType").Rows(i).Item("TypeID")))
+                    lstType.Items.Add(dsInternetType.Tables("InternetType").Rows(i).Item("TypeTextYourLanguage").ToString & "")
+                    lstType_1.Items.Add(CLng(dsInternetType.Tables("InternetType").Rows(i).Item("TypeID")))
                 End If
             Next
             Return True
@@ -290,6 +307,8 @@ Partial Public Class frmInternetLinks
         dr = Nothing
     End Sub
     Private Sub LoadList1()
+        ' Clearing the lists raises no selection change, so the shown link is saved here first.
+        UpdateLinks()
         List1.Items.Clear()
         List1_1.Items.Clear()
         ' Load the combobox and list box with Link
@@ -469,6 +488,114 @@ Partial Public Class frmInternetLinks
             Return False
         End Try
     End Function
+
+    ''' <summary>
+    ''' Saves the two texts of the group that lstGroup_1 points at. Nothing is written when no
+    ''' group is chosen.
+    ''' </summary>
+    Private Sub UpdateGroup()
+        strSql = "SELECT * FROM InternetGroup WHERE CLng(GroupNumber) = ?"
+        Dim oAdapt As New OleDbDataAdapter(strSql, ConCigars)
+        oAdapt.SelectCommand.Parameters.AddWithValue("?", CLng(lstGroup_1.SelectedItem))
+        Dim ds As New DataSet
+        oAdapt.Fill(ds, "InternetGroup")
+        If ds.Tables("InternetGroup").Rows.Count > 0 Then
+            ds.Tables("InternetGroup").Rows(0)("GroupTextEnglish") = Trim(txtGroup_0.Text)
+            ds.Tables("InternetGroup").Rows(0)("GroupTextYourLanguage") = Trim(txtGroup_1.Text)
+            ' Creating the builder is what lets the adapter write the changed row.
+            Dim cb As New OleDbCommandBuilder(oAdapt)
+            oAdapt.Update(ds, "InternetGroup")
+        End If
+    End Sub
+    ''' <summary>
+    ''' Saves the two texts of the type that lstType_1 points at. Nothing is written when no type
+    ''' is chosen.
+    ''' </summary>
+    Private Sub UpdateType()
+        strSql = "SELECT * FROM InternetType WHERE CLng(TypeID) = ?"
+        Dim oAdapt As New OleDbDataAdapter(strSql, ConCigars)
+        oAdapt.SelectCommand.Parameters.AddWithValue("?", CLng(lstType_1.SelectedItem))
+        Dim ds As New DataSet
+        oAdapt.Fill(ds, "InternetType")
+        If ds.Tables("InternetType").Rows.Count > 0 Then
+            ds.Tables("InternetType").Rows(0)("TypeTextEnglish") = Trim(txtType_0.Text)
+            ds.Tables("InternetType").Rows(0)("TypeTextYourLanguage") = Trim(txtType_1.Text)
+            Dim cb As New OleDbCommandBuilder(oAdapt)
+            oAdapt.Update(ds, "InternetType")
+        End If
+    End Sub
+    ''' <summary>
+    ''' Saves the shown fields to the link that List1_1 points at. Nothing is written when no link
+    ''' is shown. The two dates are set by the program (insert, SiteConnect) and not saved here;
+    ''' group and type are saved only when one is chosen in cboGroup_1 / cboType_1.
+    ''' </summary>
+    Private Sub UpdateLinks()
+        strSql = "SELECT * FROM InternetLinks WHERE CLng(LinkID) = ?"
+        Dim oAdapt As New OleDbDataAdapter(strSql, ConCigars)
+        oAdapt.SelectCommand.Parameters.AddWithValue("?", CLng(List1_1.SelectedItem))
+        Dim ds As New DataSet
+        oAdapt.Fill(ds, "InternetLinks")
+        If ds.Tables("InternetLinks").Rows.Count > 0 Then
+            Dim dRow As DataRow = ds.Tables("InternetLinks").Rows(0)
+            dRow("LinkName") = Trim(Text1_0.Text)
+            dRow("LinkHyper") = Trim(Text1_1.Text)
+            dRow("LinkNote") = Text1_2.Text
+            dRow("LinkUserName") = Text1_3.Text
+            dRow("LinkPassword") = Text1_4.Text
+            dRow("LinkFavourite") = Check1.Checked
+            dRow("LinkOwnBrowser") = Check2.Checked
+            If ListGroup1.SelectedIndex >= 0 Then
+                dRow("LinkGroupID") = CLng(ListGroup1.SelectedItem)
+                dRow("LinkGroupName") = cboGroup_1.Text
+            End If
+            If lstType1.SelectedIndex >= 0 Then
+                dRow("LinkTypeID") = CLng(lstType1.SelectedItem)
+                dRow("LinkTypeName") = cboType_1.Text
+            End If
+            dRow("LinkLanguage") = cboLanguage_1.Text
+            dRow("LinkCountry") = cboCountry_1.Text
+            Dim cb As New OleDbCommandBuilder(oAdapt)
+            oAdapt.Update(ds, "InternetLinks")
+        End If
+    End Sub
+    ''' <summary>
+    ''' Empties the link fields. List1_1 is deselected first, so that UpdateLinks cannot write the
+    ''' empty fields over the link shown before.
+    ''' </summary>
+    Private Sub ClearLinks()
+        List1_1.SelectedIndex = -1
+        Text1_0.Text = ""
+        Text1_1.Text = ""
+        Text1_2.Text = ""
+        Text1_3.Text = ""
+        Text1_4.Text = ""
+        Text1_5.Text = ""
+        Text1_6.Text = ""
+        Check1.Checked = False
+        Check2.Checked = False
+    End Sub
+    ''' <summary>
+    ''' Prints the links in dsInternetLinks through Word: one paragraph per field, a blank one
+    ''' between links, then Word prints the document and closes.
+    ''' </summary>
+    Private Sub PrintWord()
+        Dim wdDoc As Word.Document
+        m_wdApp = New Word.Application
+        wdDoc = m_wdApp.Documents.Add()
+        For Each dRow As DataRow In dsInternetLinks.Tables("InternetLinks").Rows
+            m_wdApp.Selection.TypeText(Label11.Text & " " & dRow("LinkName").ToString)
+            m_wdApp.Selection.TypeParagraph()
+            m_wdApp.Selection.TypeText(Label12.Text & " " & dRow("LinkHyper").ToString)
+            m_wdApp.Selection.TypeParagraph()
+            m_wdApp.Selection.TypeText(Label15.Text & " " & dRow("LinkNote").ToString)
+            m_wdApp.Selection.TypeParagraph()
+            m_wdApp.Selection.TypeParagraph()
+        Next
+        wdDoc.PrintOut()
+        wdDoc.Close(False)
+        m_wdApp.Quit()
+        m_wdApp = Nothing
+    End Sub
 
 #End Region
 

@@ -118,6 +118,10 @@ Public Class frmMyCigars
         frmCigarTips.Show()
     End Sub
 
+    Private Sub mnuInternetLinks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInternetLinks.Click
+        frmInternetLinks.Show()
+    End Sub
+
     Private Sub mnuScreenText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuScreenText.Click
         frmScreenText.Show()
     End Sub
