@@ -82,7 +82,7 @@ Public Class frmCigarBrand
             sqlCmd.ExecuteNonQuery()
         End If
         LoadList1()
-        List1.SelectedIndex = 0
+        If List1.Items.Count > 0 Then List1.SelectedIndex = 0
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click

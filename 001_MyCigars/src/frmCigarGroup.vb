@@ -93,7 +93,7 @@ Public Class frmCigarGroup
             comCigarGroup.ExecuteNonQuery()
         End If
         LoadList1()
-        List1.SelectedIndex = 0
+        If List1.Items.Count > 0 Then List1.SelectedIndex = 0
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
@@ -126,6 +126,7 @@ Public Class frmCigarGroup
         End Try
     End Sub
     Private Sub UpdateGroup()
+        If Len(TextBox1.Text) = 0 Then Exit Sub
         strSql = "SELECT * FROM CigarGroup WHERE CLng(RecordNo) ="
         ' With nothing selected, CLng of Nothing is 0, so only a record with RecordNo 0 can match.
         strSql = strSql & Chr(34) & CStr(CLng(List1_1.SelectedItem)) & Chr(34)

@@ -250,8 +250,8 @@ Public Class frmCountry
                 ' select row 0 (first row)
                 DataRow_ = dsMyDataSet.Tables("Country").Rows(0)
 
-                ' A null flag gives an empty string through ToString. So does the "" that
-                ' cmdDeletePic_Click stores, and both cases mean no picture.
+                ' A null flag gives an empty string through ToString and means no picture. The ""
+                ' that cmdDeletePic_Click stores reads back as an empty byte array, checked below.
                 If DataRow_.Item("CountryFlag").ToString = "" Or DataRow_.Item("CountryFlag").ToString Is Nothing Then
                     Picture1.Image = Nothing
                     dsMyDataSet.Dispose()
@@ -265,7 +265,7 @@ Public Class frmCountry
                 ' throws, and the error is caught below.
                 BLOBData = DataRow_.Item("CountryFlag")
 
-                If BLOBData Is Nothing Then
+                If BLOBData Is Nothing OrElse BLOBData.Length = 0 Then
                     dsMyDataSet.Dispose()
                     dsMyDataSet = Nothing
                     myDataAdapter.Dispose()
@@ -359,7 +359,7 @@ Public Class frmCountry
             ' The command builder creates the INSERT from the adapter's SELECT and must exist
             ' before Update is called.
             myDataRowsCommandBuilder = New OleDbCommandBuilder(myDataAdapter)
-            myDataAdapter.Update(dsMyDataSet)
+            myDataAdapter.Update(dsMyDataSet, "Country")
             dsMyDataSet.Dispose()
             myDataAdapter = Nothing
 

@@ -40,14 +40,13 @@ Public Class frmEditHelp
         strSql = strSql & "?"
 
         Dim daSelection As OleDbDataAdapter = New OleDbDataAdapter(strSql, ConLanguage)
-        ' OleDb binds "?" placeholders by position, so the parameter name is ignored. A Nothing
-        ' m_FileExt is sent as an empty string.
-        daSelection.SelectCommand.Parameters.AddWithValue("@MyLanguage", If(m_FileExt, ""))
-        Dim dsLanguage1 As New DataSet
+        ' OleDb binds "?" placeholders by position, so the parameter name is ignored. The left
+        ' box is the English one, so its rows are the English rows.
+        daSelection.SelectCommand.Parameters.AddWithValue("@MyLanguage", "English")
+        dsLanguage1 = New DataSet
         daSelection.Fill(dsLanguage1, "Language1")
 
-        ' When no row matches the chosen language, the English row is loaded instead. In Jet SQL
-        ' the double quotes mark a string literal.
+        ' In Jet SQL the double quotes mark a string literal.
         If dsLanguage1.Tables("Language1").Rows.Count <= 0 Then
             strSql = "SELECT * FROM " & lblHelp.Text & " WHERE CStr(MyLanguage) ="
             strSql = strSql & Chr(34) & "English" & Chr(34)
@@ -61,7 +60,7 @@ Public Class frmEditHelp
 
         daSelection = New OleDbDataAdapter(strSql, ConLanguage)
         daSelection.SelectCommand.Parameters.AddWithValue("@MyLanguage", If(m_FileExt, ""))
-        Dim dsLanguage2 As New DataSet
+        dsLanguage2 = New DataSet
         daSelection.Fill(dsLanguage2, "Language2")
         If dsLanguage2.Tables("Language2").Rows.Count <= 0 Then
             strSql = "SELECT * FROM " & lblHelp.Text & " WHERE CStr(MyLanguage) ="
@@ -88,7 +87,7 @@ Public Class frmEditHelp
             daSelection.Fill(dsLanguage3, "Language3")
         End If
         ' Rows(0) throws if neither the chosen language nor English has a row. Activated's On
-        ' Error Resume Next then goes on to ShowColors, and the designer captions stay.
+        ' Error Resume Next then goes on to LoadcmbLanguage, and the designer captions stay.
         With dsLanguage3.Tables("Language3").Rows(0)
             Label1.Text = CStr(.Item("Label1"))
             Label2.Text = CStr(.Item("Label2"))
@@ -100,7 +99,7 @@ Public Class frmEditHelp
         cmbLanguage1.Items.Clear()
 
         For I As Integer = 0 To dsLanguage2.Tables("Language2").Rows.Count - 1
-            cmbLanguage1.Items.Add(dsLanguage2.Tables("Language2").Rows(I).Item("Language").ToString)
+            cmbLanguage1.Items.Add(dsLanguage2.Tables("Language2").Rows(I).Item("MyLanguage").ToString)
         Next I
         cmbLanguage0.Items.Add("English")
         ' Setting Text to a listed item selects it and raises SelectedIndexChanged, which loads
@@ -115,12 +114,12 @@ Public Class frmEditHelp
     ''' </summary>
     Private Sub frmEditHelp_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         On Error Resume Next
+        ReadText()
         LoadcmbLanguage()
         cmbFonts0.ReloadFonts()
         cmbFonts0.Text = "Arial"
         cmbFonts1.ReloadFonts()
         cmbFonts1.Text = "Arial"
-        ReadText()
         ShowColors()
     End Sub
 
@@ -150,7 +149,8 @@ Public Class frmEditHelp
             End If
         End If
 
-        If Len(Text1_1.Text) <> 0 Then
+        ' In English both boxes hold the English row, so the right one is saved only when edited.
+        If Len(Text1_1.Text) <> 0 And Text1_1.Modified Then
             strSql = "SELECT * FROM " + lblHelp.Text & " WHERE CStr(MyLanguage) ="
             strSql = strSql & "?"
 

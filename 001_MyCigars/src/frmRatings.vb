@@ -131,7 +131,7 @@ Public Class frmRatings
 
     LoadList1()
     'Select first index:
-    List1.SelectedIndex = 0
+    If List1.Items.Count > 0 Then List1.SelectedIndex = 0
     'reset flag:
     boolFirst = False
   End Sub

@@ -1,0 +1,258 @@
+Imports System.Reflection
+Imports Mono.Data.Sqlite
+Imports MyCigars
+
+''' <summary>
+''' Issue 3: cigar types, groups, ratings, countries and language, screen texts, help, help editor
+''' and transfer, each opened from the main window's menu (brands are in StartTests).
+''' </summary>
+Public Class ReferenceScreensTests
+
+    Private Shared Function Forms() As MyCigars.My.MyProject.MyForms
+        Return MyCigars.My.MyProject.Forms
+    End Function
+
+    ''' <summary>Runs SQL on the program's Cigars.db2 and returns the first column of each row.</summary>
+    Private Shared Function Db(ByVal sql As String) As String()
+        Using con As New SqliteConnection("Data Source=" & Path.Combine(m_Path, "Cigars.db2"))
+            con.Open()
+            Dim rows As New List(Of String)
+            Using reader = New SqliteCommand(sql, con).ExecuteReader()
+                While reader.Read()
+                    rows.Add(reader(0).ToString())
+                End While
+            End Using
+            Return rows.ToArray()
+        End Using
+    End Function
+
+    Private Shared Function Open(ByVal item As ToolStripMenuItem, ByVal form As Func(Of Form)) As Object
+        item.PerformClick()
+        Activate(form())
+        Return form()
+    End Function
+
+    ''' <summary>The control of that name on the form, for screens that share their controls' names.</summary>
+    Private Shared Function Ctl(ByVal f As Form, ByVal name As String) As Object
+        Return f.Controls.Find(name, True)(0)
+    End Function
+
+    ''' <summary>Raises a control's protected event method as a user's click would.</summary>
+    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
+    End Sub
+
+    <Fact>
+    Public Sub TypesGroupsAndRatingsAreAddedRenamedKeptAndDeleted()
+        Dim main As frmMyCigars = StartMain()
+        Dim screens = {Tuple.Create(main.mnuCigarType, CType(Function() Forms().frmCigarType, Func(Of Form)), "CigarType"),
+                       Tuple.Create(main.mnuCigarGroup, CType(Function() Forms().frmCigarGroup, Func(Of Form)), "CigarGroup"),
+                       Tuple.Create(main.mnuRatings, CType(Function() Forms().frmRatings, Func(Of Form)), "CigarRatings")}
+        For Each s In screens
+            Dim f As Form = Open(s.Item1, s.Item2)
+            Ctl(f, "btnNew").PerformClick()
+            Ctl(f, "TextBox1").Text = "Robusto"
+            Ctl(f, "btnNew").PerformClick()
+            Ctl(f, "TextBox1").Text = "Corona"
+            f.Close()
+            f = Open(s.Item1, s.Item2)
+            Assert.Equal({"Corona", "Robusto"}, CType(Ctl(f, "List1"), ListBox).Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray())
+            For n As Integer = 1 To 2
+                AnswerNextMessage(DialogResult.Yes)
+                Ctl(f, "btnDelete").PerformClick()
+            Next
+            Assert.Empty(Db("SELECT * FROM " & s.Item3))
+            f.Close()
+        Next
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EmptyGroupNameIsNotSaved()
+        Dim main As frmMyCigars = StartMain()
+        Dim groups As frmCigarGroup = Open(main.mnuCigarGroup, Function() Forms().frmCigarGroup)
+        groups.btnNew.PerformClick()
+        groups.TextBox1.Text = "Cuban"
+        groups.btnNew.PerformClick()
+        groups.List1.SelectedIndex = 0
+        groups.TextBox1.Text = ""
+        groups.List1.SelectedIndex = 1
+        Assert.Equal({"Cuban", "???"}, Db("SELECT CigarGroup FROM CigarGroup ORDER BY RecordNo"))
+        groups.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub NoAnswerDeletesNothing()
+        Dim main As frmMyCigars = StartMain()
+        Dim types As frmCigarType = Open(main.mnuCigarType, Function() Forms().frmCigarType)
+        types.btnNew.PerformClick()
+        AnswerNextMessage(DialogResult.No)
+        types.btnDelete.PerformClick()
+        Assert.Single(Db("SELECT * FROM CigarType"))
+        types.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub NewCountryIsStoredAndItsEditsAreSaved()
+        Dim main As frmMyCigars = StartMain()
+        Dim countries As frmCountry = Open(main.mnuCountry, Function() Forms().frmCountry)
+        countries.TabControl1.SelectedTab = countries.TabPage2
+        countries.cmdNew.PerformClick()
+        countries.Text2.Text = "NOK"
+        countries.Text3.Text = "1.5"
+        countries.Text4.Text = "47"
+        countries.Text5.Text = "NO"
+        countries.Text6.Text = "Norsk"
+        countries.Close()
+        Assert.Equal({"???|NOK|1.5|47|NO|Norsk"}, Db("SELECT Country || '|' || Currency || '|' || ExchangeRate || '|' || CountryPrefix || '|' || CountryFix || '|' || CountryLanguage FROM Country"))
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DeletedFlagIsNotShownAgain()
+        Dim main As frmMyCigars = StartMain()
+        Dim flag As New MemoryStream()
+        Using b As New Drawing.Bitmap(6, 4)
+            b.Save(flag, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim hex As String = BitConverter.ToString(flag.ToArray()).Replace("-", "")
+        Db("INSERT INTO Country (Country, CountryFlag) VALUES ('Cuba', X'" & hex & "'), ('Norway', X'" & hex & "')")
+        Dim countries As frmCountry = Open(main.mnuCountry, Function() Forms().frmCountry)
+        countries.TabControl1.SelectedTab = countries.TabPage2
+        countries.List2.SelectedIndex = 0
+        AnswerNextMessage(DialogResult.Yes)
+        countries.cmdDeletePic.PerformClick()
+        countries.List2.SelectedIndex = 1
+        Assert.NotNull(countries.Picture1.Image)
+        countries.List2.SelectedIndex = 0
+        Assert.Null(countries.Picture1.Image)
+        countries.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ChosenLanguageWithTextsIsStoredAndTheMainWindowReReadsItsTexts()
+        Dim main As frmMyCigars = StartMain()
+        Db("INSERT INTO Country (Country, CountryLanguage) VALUES ('Norway', 'Norsk')")
+        Db("INSERT INTO frmCountry (MyLanguage, Form) VALUES ('Norsk', 'Land')")
+        Db("INSERT INTO frmMyCigars (MyLanguage, Form) VALUES ('Norsk', 'Mine Sigarer')")
+        Dim countries As frmCountry = Open(main.mnuCountry, Function() Forms().frmCountry)
+        countries.List1.SelectedItem = "Norsk"
+        countries.cmdOK.PerformClick()
+        Assert.Equal({"Norsk|Norsk"}, Db("SELECT LanguageScreen || '|' || LanguagePrint FROM MyRecord WHERE RecID = 1"))
+        Assert.Equal("Mine Sigarer", main.Text)
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub NewLanguageGetsACopyOfEveryEnglishScreenTextAndOpensTheEditor()
+        Dim main As frmMyCigars = StartMain()
+        Db("INSERT INTO Country (Country, CountryLanguage) VALUES ('Norway', 'Norsk')")
+        Dim countries As frmCountry = Open(main.mnuCountry, Function() Forms().frmCountry)
+        countries.List1.SelectedItem = "Norsk"
+        countries.cmdOK.PerformClick()
+        Application.DoEvents()
+        For Each table As String In Db("SELECT name FROM sqlite_master WHERE type = 'table' AND name LIKE 'frm%'")
+            Assert.Equal(Db("SELECT RecID FROM " & table & " WHERE MyLanguage = 'English'").Length, Db("SELECT RecID FROM " & table & " WHERE MyLanguage = 'Norsk'").Length)
+        Next
+        Assert.Equal({"Cigar Brands"}, Db("SELECT Form FROM frmCigarBrand WHERE MyLanguage = 'Norsk'"))
+        Assert.Equal({"Norsk"}, Db("SELECT LanguageScreen FROM MyRecord"))
+        Assert.True(Forms().frmScreenText.Visible)
+        Forms().frmScreenText.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ScreenTextEditedInTheGridIsSaved()
+        Dim main As frmMyCigars = StartMain()
+        Dim texts As frmScreenText = Open(main.mnuScreenText, Function() Forms().frmScreenText)
+        Dim row As DataGridViewRow = texts.dgvTables.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(2).Value.ToString() = "frmRatings")
+        texts.dgvTables.CurrentCell = row.Cells(2)
+        Raise(texts.dgvTables, "OnCellDoubleClick", New DataGridViewCellEventArgs(2, row.Index))
+        texts.Grid1.CurrentCell = texts.Grid1.Rows(0).Cells("Form")
+        texts.Grid1.BeginEdit(True)
+        texts.Grid1.EditingControl.Text = "Karakterer"
+        texts.Grid1.EndEdit()
+        ' Leaving the row commits its edit, as a user does before pressing the save button.
+        texts.Grid1.BindingContext(texts.Grid1.DataSource, texts.Grid1.DataMember).EndCurrentEdit()
+        texts.btnUpdateRecordset.PerformClick()
+        Assert.Equal({"Karakterer"}, Db("SELECT Form FROM frmRatings"))
+        texts.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub HelpFallsBackToEnglishAndSavesAnEditOnClosing()
+        Dim main As frmMyCigars = StartMain()
+        Dim types As frmCigarType = Open(main.mnuCigarType, Function() Forms().frmCigarType)
+        m_FileExt = "Norsk"
+        types.btnHelp.PerformClick()
+        Activate(Forms().frmHelp)
+        Assert.Equal("Help for Cigar Types.", Forms().frmHelp.Text1.Text.Trim())
+        Forms().frmHelp.Close()
+        m_FileExt = "English"
+        types.btnHelp.PerformClick()
+        Activate(Forms().frmHelp)
+        Forms().frmHelp.Text1.Text = "Short and thick cigars."
+        Forms().frmHelp.Close()
+        Assert.Contains("Short and thick cigars.", Db("SELECT MyHelp FROM frmCigarType")(0))
+        types.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub HelpEditorShowsBothTextsAndSavesTheEnglishEdit()
+        Dim main As frmMyCigars = StartMain()
+        Dim types As frmCigarType = Open(main.mnuCigarType, Function() Forms().frmCigarType)
+        types.btnHelp.PerformClick()
+        Activate(Forms().frmHelp)
+        Raise(Forms().frmHelp.Label1, "OnClick", EventArgs.Empty)
+        Activate(Forms().frmEditHelp)
+        Dim editor As frmEditHelp = Forms().frmEditHelp
+        Assert.Equal({"Help for Cigar Types.", "Help for Cigar Types."}, {editor.Text1_0.Text.Trim(), editor.Text1_1.Text.Trim()})
+        editor.Text1_0.Text = "Edited in English."
+        editor.Close()
+        Assert.Contains("Edited in English.", Db("SELECT MyHelp FROM frmCigarType")(0))
+        types.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub HelpEditorShowsTheEnglishTextBesideAnotherLanguage()
+        Dim main As frmMyCigars = StartMain()
+        Db("INSERT INTO frmCigarType (MyLanguage, MyHelp) VALUES ('Norsk', '{\rtf1 Norsk hjelp.}')")
+        m_FileExt = "Norsk"
+        Dim help As frmHelp = Forms().frmHelp
+        help.Label1.Text = "frmCigarType"
+        help.Show()
+        Activate(help)
+        Raise(help.Label1, "OnClick", EventArgs.Empty)
+        Activate(Forms().frmEditHelp)
+        Dim editor As frmEditHelp = Forms().frmEditHelp
+        Assert.Equal({"Help for Cigar Types.", "Norsk hjelp."}, {editor.Text1_0.Text.Trim(), editor.Text1_1.Text.Trim()})
+        editor.Close()
+        m_FileExt = "English"
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TransferWritesTheChosenCigarAsANewRow()
+        Dim main As frmMyCigars = StartMain()
+        Db("INSERT INTO Cigars (CigarName, CigarTypeID, CigarsInStock) VALUES ('Montecristo No. 4', 2, 5), ('Partagas D4', 2, 3)")
+        ' The program is started in its own folder, where the transfer opens the databases by name.
+        Dim folder As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = m_Path
+        Dim transfer As frmTransferCigars = Open(main.mnuTransferCigars, Function() Forms().frmTransferCigars)
+        transfer.cboDatabase0.SelectedIndex = 0
+        transfer.cboDatabase1.SelectedIndex = 0
+        transfer.cboDrinks0.SelectedItem = "Partagas D4"
+        transfer.btnStart4.PerformClick()
+        Assert.Equal({"Montecristo No. 4|5", "Partagas D4|3", "Partagas D4|3"}, Db("SELECT CigarName || '|' || CigarsInStock FROM Cigars ORDER BY CigarCounter"))
+        transfer.Close()
+        Environment.CurrentDirectory = folder
+        main.Close()
+    End Sub
+
+End Class
