@@ -1,7 +1,6 @@
 Imports System.Drawing
 Imports System.Drawing.Printing
 Imports System.Reflection
-Imports Mono.Data.Sqlite
 Imports MyCigars
 
 ''' <summary>
@@ -24,7 +23,7 @@ Public Class InternetLinksTests
         links.txtType_1.Focus()
         Assert.Equal({"Shops"}, links.lstGroup.Items.Cast(Of Object).ToArray())
         Assert.Equal({"Online shop"}, links.lstType.Items.Cast(Of Object).ToArray())
-        Assert.Equal("1", Sql("SELECT GroupNumber FROM InternetType"))
+        Assert.Equal("1", Db("SELECT GroupNumber FROM InternetType")(0))
 
         AnswerNextMessage(DialogResult.Yes)
         links.btnDeleteType.PerformClick()
@@ -38,7 +37,7 @@ Public Class InternetLinksTests
     <Fact>
     Public Sub LinkAddedIsShownEditedAndKeptAfterReopening()
         Dim main As frmMyCigars = StartMain()
-        Sql("INSERT INTO InternetGroup (GroupTextEnglish) VALUES ('Shops'); INSERT INTO InternetType (GroupNumber, TypeTextEnglish) VALUES (1, 'Online shop')")
+        Db("INSERT INTO InternetGroup (GroupTextEnglish) VALUES ('Shops'); INSERT INTO InternetType (GroupNumber, TypeTextEnglish) VALUES (1, 'Online shop')")
         Dim links As frmInternetLinks = OpenLinks(main)
         links.cboGroup_0.SelectedIndex = 0
         links.cboType_0.SelectedIndex = 0
@@ -60,7 +59,7 @@ Public Class InternetLinksTests
     <Fact>
     Public Sub LinksAreFoundByGroupTypeAndFavourites()
         Dim main As frmMyCigars = StartMain()
-        Sql("INSERT INTO InternetGroup (GroupTextEnglish) VALUES ('Shops'), ('Clubs');" &
+        Db("INSERT INTO InternetGroup (GroupTextEnglish) VALUES ('Shops'), ('Clubs');" &
             "INSERT INTO InternetType (GroupNumber, TypeTextEnglish) VALUES (1, 'Local'), (1, 'Online');" &
             "INSERT INTO InternetLinks (LinkName, LinkGroupID, LinkTypeID, LinkFavourite) VALUES ('A', 1, 1, 0), ('B', 1, 2, 1), ('C', 2, 0, 1)")
         Dim links As frmInternetLinks = OpenLinks(main)
@@ -78,12 +77,12 @@ Public Class InternetLinksTests
     Public Sub OpeningALinkStampsItsLastUsedDate()
         Dim main As frmMyCigars = StartMain()
         ' The program's own browser, so that no outside browser is started.
-        Sql("UPDATE MyRecord SET ShowWebInOwnBrowser = 1; INSERT INTO InternetGroup (GroupTextEnglish) VALUES ('Shops');" &
+        Db("UPDATE MyRecord SET ShowWebInOwnBrowser = 1; INSERT INTO InternetGroup (GroupTextEnglish) VALUES ('Shops');" &
             "INSERT INTO InternetLinks (LinkName, LinkHyper, LinkGroupID) VALUES ('A', 'http://a.example/', 1)")
         Dim links As frmInternetLinks = OpenLinks(main)
         links.cboGroup_0.SelectedIndex = 0
         links.btnConnect.PerformClick()
-        Assert.Equal(Now.ToShortDateString(), Sql("SELECT LinkLastUsed FROM InternetLinks"))
+        Assert.Equal(Now.ToShortDateString(), Db("SELECT LinkLastUsed FROM InternetLinks")(0))
         Assert.Equal("http://a.example/", MyCigars.My.MyProject.Forms.frmWeb.cboURL.Text)
         MyCigars.My.MyProject.Forms.frmWeb.Close()
         links.Close()
@@ -135,7 +134,7 @@ Public Class InternetLinksTests
         For i As Integer = 1 To count
             setup &= "INSERT INTO InternetLinks (LinkName, LinkHyper, LinkGroupID) VALUES ('Link " & i & "', 'http://link" & i & ".example/', 1);"
         Next
-        Sql(setup & "INSERT INTO InternetGroup (GroupTextEnglish) VALUES ('Shops')")
+        Db(setup & "INSERT INTO InternetGroup (GroupTextEnglish) VALUES ('Shops')")
         Dim links As frmInternetLinks = OpenLinks(main)
         links.cboGroup_0.SelectedIndex = 0
         Return links
@@ -149,16 +148,6 @@ Public Class InternetLinksTests
             Next
         Next
         Return False
-    End Function
-
-    ''' <summary>Runs SQL on the program's Cigars.db2 and returns the first value read, if any.</summary>
-    Private Shared Function Sql(ByVal text As String) As String
-        Using con As New SqliteConnection("Data Source=" & Path.Combine(m_Path, "Cigars.db2"))
-            con.Open()
-            Using cmd As New SqliteCommand(text, con)
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
     End Function
 
 End Class

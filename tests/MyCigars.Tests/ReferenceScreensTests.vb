@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports Mono.Data.Sqlite
 Imports MyCigars
 
 ''' <summary>
@@ -10,20 +9,6 @@ Public Class ReferenceScreensTests
 
     Private Shared Function Forms() As MyCigars.My.MyProject.MyForms
         Return MyCigars.My.MyProject.Forms
-    End Function
-
-    ''' <summary>Runs SQL on the program's Cigars.db2 and returns the first column of each row.</summary>
-    Private Shared Function Db(ByVal sql As String) As String()
-        Using con As New SqliteConnection("Data Source=" & Path.Combine(m_Path, "Cigars.db2"))
-            con.Open()
-            Dim rows As New List(Of String)
-            Using reader = New SqliteCommand(sql, con).ExecuteReader()
-                While reader.Read()
-                    rows.Add(reader(0).ToString())
-                End While
-            End Using
-            Return rows.ToArray()
-        End Using
     End Function
 
     Private Shared Function Open(ByVal item As ToolStripMenuItem, ByVal form As Func(Of Form)) As Object

@@ -1,4 +1,5 @@
 Imports System.Diagnostics
+Imports Mono.Data.Sqlite
 Imports MyCigars
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -26,6 +27,23 @@ Module TestProgram
         Return main
     End Function
 
+    ''' <summary>Runs SQL, with ? values, on the program's Cigars.db2 and returns the first column of each row.</summary>
+    Public Function Db(ByVal sql As String, ByVal ParamArray values() As Object) As String()
+        Using con As New SqliteConnection("Data Source=" & Path.Combine(m_Path, "Cigars.db2")), cmd As New SqliteCommand(sql, con)
+            con.Open()
+            For Each value As Object In values
+                cmd.Parameters.AddWithValue(Nothing, value)
+            Next
+            Dim rows As New List(Of String)
+            Using reader = cmd.ExecuteReader()
+                While reader.Read()
+                    rows.Add(reader(0).ToString())
+                End While
+            End Using
+            Return rows.ToArray()
+        End Using
+    End Function
+
     ''' <summary>Raises Activated as the window manager does when the user brings the form to the front
     ''' (Xvfb has no window manager).</summary>
     Public Sub Activate(ByVal frm As Form)
@@ -33,13 +51,18 @@ Module TestProgram
         GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {EventArgs.Empty})
     End Sub
 
+    ''' <summary>The text of the last message box answered.</summary>
+    Public LastMessage As String
+
     ''' <summary>Answers the next message box with the given button, as a user clicks it.</summary>
     Public Sub AnswerNextMessage(ByVal answer As DialogResult)
+        LastMessage = Nothing
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
                                    If f.GetType().Name.Contains("MessageBox") Then
                                        t.Stop()
+                                       LastMessage = CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
                                        f.DialogResult = answer
                                        Exit For
                                    End If

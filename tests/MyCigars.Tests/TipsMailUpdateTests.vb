@@ -1,7 +1,5 @@
 Imports System.Diagnostics
 Imports System.Net.Sockets
-Imports System.Reflection
-Imports Mono.Data.Sqlite
 Imports MyCigars
 
 ''' <summary>
@@ -14,7 +12,7 @@ Public Class TipsMailUpdateTests
     <Fact>
     Public Sub TipCategoriesAndTipsAddedEditedAndDeletedStayAfterReopening()
         Dim main As frmMyCigars = StartMain()
-        Exec("INSERT INTO Country (Country, CountryLanguage) VALUES ('United Kingdom', 'English')")
+        Db("INSERT INTO Country (Country, CountryLanguage) VALUES ('United Kingdom', 'English')")
         Dim tips As frmCigarTips = OpenTips(main)
         tips.Tab1.SelectedTab = tips.TabPage2
         Application.DoEvents()
@@ -60,10 +58,10 @@ Public Class TipsMailUpdateTests
     Public Sub TipMailedFromTheTipsScreenArrivesAtTheMailServer()
         Using mail As New StandIn("MailServer/mailserver.py", 25)
             Dim main As frmMyCigars = StartMain()
-            Exec("INSERT INTO Country (Country, CountryLanguage) VALUES ('United Kingdom', 'English')")
-            Exec("INSERT INTO CigarTipsCategory (Language, CategoryText) VALUES ('English', 'Cuban')")
-            Exec("INSERT INTO CigarTips (Language, CategoryNo, CategoryText, TipsName) VALUES ('English', 1, 'Cuban', 'Cut clean')")
-            Exec("UPDATE MyRecord SET MailAdresse = 'me@localhost'")
+            Db("INSERT INTO Country (Country, CountryLanguage) VALUES ('United Kingdom', 'English')")
+            Db("INSERT INTO CigarTipsCategory (Language, CategoryText) VALUES ('English', 'Cuban')")
+            Db("INSERT INTO CigarTips (Language, CategoryNo, CategoryText, TipsName) VALUES ('English', 1, 'Cuban', 'Cut clean')")
+            Db("UPDATE MyRecord SET MailAdresse = 'me@localhost'")
             Dim tips As frmCigarTips = OpenTips(main)
             tips.btnMail.PerformClick()
             Dim mailForm As frmEmail = MyCigars.My.MyProject.Forms.frmEmail
@@ -85,13 +83,15 @@ Public Class TipsMailUpdateTests
     Public Sub EmptyOrMalformedRecipientShowsAnErrorAndSendsNothing()
         Using mail As New StandIn("MailServer/mailserver.py", 25)
             Dim main As frmMyCigars = StartMain()
-            Exec("UPDATE MyRecord SET MailAdresse = 'me@localhost'")
+            Db("UPDATE MyRecord SET MailAdresse = 'me@localhost'")
             Dim mailForm As frmEmail = MyCigars.My.MyProject.Forms.frmEmail
             mailForm.Show()
             Application.DoEvents()
             For Each recipient As String In {"", "friend-at-nowhere"}
                 mailForm.txtTo.Text = recipient
-                Assert.Equal("Please enter a valid e-mail address for the recipient.", MessageShownBy(AddressOf mailForm.btnSend.PerformClick))
+                AnswerNextMessage(DialogResult.OK)
+                mailForm.btnSend.PerformClick()
+                Assert.Equal("Please enter a valid e-mail address for the recipient.", LastMessage)
             Next
             Assert.Empty(Directory.GetFiles(mail.Dir))
             mailForm.Close()
@@ -103,7 +103,7 @@ Public Class TipsMailUpdateTests
     Public Sub WriteToMeArrivesAtTheSupplierAddress()
         Using mail As New StandIn("MailServer/mailserver.py", 25)
             Dim main As frmMyCigars = StartMain()
-            Exec("UPDATE MyRecord SET MailAdresse = 'me@localhost'")
+            Db("UPDATE MyRecord SET MailAdresse = 'me@localhost'")
             main.mnuWriteToMe.PerformClick()
             Dim writeForm As frmWriteToMe = MyCigars.My.MyProject.Forms.frmWriteToMe
             Application.DoEvents()
@@ -163,35 +163,6 @@ Public Class TipsMailUpdateTests
         Dim upd As frmUpdate = MyCigars.My.MyProject.Forms.frmUpdate
         Activate(upd)
         Return upd
-    End Function
-
-    Private Shared Sub Exec(ByVal sql As String)
-        Using con As New SqliteConnection("Data Source=" & Path.Combine(m_Path, "Cigars.db2"))
-            con.Open()
-            Using cmd As New SqliteCommand(sql, con)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
-    ''' <summary>Clicks and returns the text of the message box that the click shows, answering it with OK.</summary>
-    Private Shared Function MessageShownBy(ByVal click As Action) As String
-        Dim shown As String = Nothing
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.GetType().Name.Contains("MessageBox") Then
-                                       t.Stop()
-                                       shown = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                                       f.DialogResult = DialogResult.OK
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        click()
-        t.Stop()
-        Return shown
     End Function
 
     Private Shared ReadOnly Property Stubs As String

@@ -1,6 +1,5 @@
 Imports System.Drawing
 Imports System.Drawing.Imaging
-Imports Mono.Data.Sqlite
 Imports MyCigars
 
 ''' <summary>
@@ -62,8 +61,8 @@ Public Class UserSettingsTests
     <Fact>
     Public Sub ScreenLanguageChosenMakesTheMainWindowReadItsTexts()
         Dim main As frmMyCigars = StartMain()
-        Exec("INSERT INTO Country (Country, CountryLanguage) VALUES ('Norway', 'Norsk')")
-        Exec("INSERT INTO frmMyCigars (MyLanguage, Form) VALUES ('Norsk', 'Mine Sigarer')")
+        Db("INSERT INTO Country (Country, CountryLanguage) VALUES ('Norway', 'Norsk')")
+        Db("INSERT INTO frmMyCigars (MyLanguage, Form) VALUES ('Norsk', 'Mine Sigarer')")
         Dim user As frmUser = OpenUser(main)
         user.cboLanguageScreen.SelectedItem = "Norsk"
         Assert.Equal("Norsk", m_FileExt)
@@ -113,7 +112,7 @@ Public Class UserSettingsTests
     <Fact>
     Public Sub NewPictureRecordTakesTheNameTypedAndIsListedOnce()
         Dim main As frmMyCigars = StartMain()
-        Exec("INSERT INTO ButtonPictures (PictureName, ButtonPicture) VALUES ('Sky', ?)", PictureBytes(Color.Blue))
+        Db("INSERT INTO ButtonPictures (PictureName, ButtonPicture) VALUES ('Sky', ?)", PictureBytes(Color.Blue))
         Dim user As frmUser = OpenUser(main)
         user.Tab1.SelectedTab = user.TabPage5
         user.cmdNewBackgroundPicRecord.PerformClick()
@@ -129,7 +128,7 @@ Public Class UserSettingsTests
     <Fact>
     Public Sub PictureChosenForToolstripButtonsAndStatusBarIsStoredAndShown()
         Dim main As frmMyCigars = StartMain()
-        Exec("INSERT INTO ButtonPictures (PictureName, ButtonPicture) VALUES ('Sky', ?)", PictureBytes(Color.Blue))
+        Db("INSERT INTO ButtonPictures (PictureName, ButtonPicture) VALUES ('Sky', ?)", PictureBytes(Color.Blue))
         Dim user As frmUser = OpenUser(main)
         user.Tab1.SelectedTab = user.TabPage4
         For Each load As Button In {user.cmdLoadToolStrip1BackPic, user.cmdLoadButtonPicture, user.cmdLoadStatus1Picture}
@@ -139,7 +138,7 @@ Public Class UserSettingsTests
             chooser.List1.SelectedIndex = 0
             chooser.cmdUsePicture.PerformClick()
         Next
-        Assert.Equal("Sky|1|Sky|1|Sky|1", Scalar("SELECT ToolStrip1PictureName || '|' || ToolStrip1PictureID || '|' || ButtonPictureName || '|' || ButtonPictureID || '|' || StatusStrip1PictureName || '|' || StatusStrip1PictureID FROM FormSetUp"))
+        Assert.Equal("Sky|1|Sky|1|Sky|1", Db("SELECT ToolStrip1PictureName || '|' || ToolStrip1PictureID || '|' || ButtonPictureName || '|' || ButtonPictureID || '|' || StatusStrip1PictureName || '|' || StatusStrip1PictureID FROM FormSetUp")(0))
         Assert.Equal({"Sky", "Sky", "Sky"}, {user.txtToolStrip1BackPic.Text, user.txtButtonPictureName.Text, user.txtStatus1PictureName.Text})
         Assert.NotNull(user.ToolStrip1.BackgroundImage)
         Assert.NotNull(user.Status1.BackgroundImage)
@@ -192,25 +191,5 @@ Public Class UserSettingsTests
         Return fileName
     End Function
 
-    Private Shared Function Connect() As SqliteConnection
-        Dim con As New SqliteConnection("Data Source=" & Path.Combine(m_Path, "Cigars.db2"))
-        con.Open()
-        Return con
-    End Function
-
-    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
-        Using con As SqliteConnection = Connect(), cmd As New SqliteCommand(sql, con)
-            For Each value As Object In values
-                cmd.Parameters.AddWithValue(Nothing, value)
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Private Shared Function Scalar(ByVal sql As String) As Object
-        Using con As SqliteConnection = Connect(), cmd As New SqliteCommand(sql, con)
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
 
 End Class
