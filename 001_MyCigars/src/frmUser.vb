@@ -495,7 +495,7 @@ Partial Public Class frmUser
 
 	''' <summary>
 	''' The fields back into MyRecord row 1 and the FormSetUp row, both read again first, since
-	''' frmSelectBackPic writes FormSetUp while this form is open.
+	''' frmSelectBackPic writes FormSetUp (the chosen pictures) while this form is open.
 	''' </summary>
 	Private Sub UpdateSettings()
 		strSql = "SELECT * FROM MyRecord WHERE RecID = ?"
@@ -544,12 +544,6 @@ Partial Public Class frmUser
 			.Item("FormTextForeColor") = cboTextForeColor.Text
 			.Item("ButtonForeColor") = cboButtonForeColor.Text
 			.Item("Status1Color") = cboStatus1Color.Text
-			.Item("ToolStrip1PictureName") = txtToolStrip1BackPic.Text
-			.Item("ToolStrip1PictureID") = Val(txtToolStrip1BackPicID.Text)
-			.Item("ButtonPictureName") = txtButtonPictureName.Text
-			.Item("ButtonPictureID") = Val(txtButtonPictureID.Text)
-			.Item("StatusStrip1PictureName") = txtStatus1PictureName.Text
-			.Item("StatusStrip1PictureID") = Val(txtStatus1PictureID.Text)
 		End With
 		Dim cbFormSetUp As New OleDbCommandBuilder(da)
 		da.Update(ds, "FormSetUp")
