@@ -97,10 +97,9 @@ Friend Class frmUpdateDatabase
         Dim [iN] As Long
         Dim sSize, sNew, sOld As String
 
-        ' The first dot anywhere in the full path is taken as the start of the extension, so no
-        ' folder in the path may contain a dot. For example, "C:\Data\shop.db2" becomes
-        ' "C:\Data\shop".
-        [iN] = InStr(sDatabasePath, ".")
+        ' The last dot in the full path is taken as the start of the extension. For example,
+        ' "C:\Data\shop.db2" becomes "C:\Data\shop".
+        [iN] = InStrRev(sDatabasePath, ".")
         sDatabasePath = Microsoft.VisualBasic.Left(sDatabasePath, ([iN] - 1))
 
         Dim sNewDatabasePath As String = sDatabasePath & "_" & Format(Now, "yyyyMMdd") & ".bck"
@@ -171,15 +170,6 @@ Friend Class frmUpdateDatabase
         Dim lDBUpdate, iProcent As Int16, ilResult, iProgress As Int32
         Dim lngResult As Long, sDatabasePath As String
         Try
-            If lstDatabaseStart.Items.Count = -1 Then
-                '--- there is no database in the dir!
-                Beep()
-                PrintLine(1, "Could not find any .db2 database!")
-                PrintLine(1)
-                MsgBox("Could not find any .db2 database!")
-                Exit Sub
-            End If
-
             tmpName = My.Application.Info.DirectoryPath & "\temp.db2"
 
             '--- open a logfile
@@ -187,6 +177,16 @@ Friend Class frmUpdateDatabase
             FileOpen(1, strLogFile, OpenMode.Output, OpenAccess.Default, OpenShare.Default, -1)
             PrintLine(1, "Compress/Compact Log from the: " & Format(Now, "Short date"))
             PrintLine(1)
+
+            If lstDatabaseStart.Items.Count = 0 Then
+                '--- there is no database in the dir!
+                Beep()
+                PrintLine(1, "Could not find any .db2 database!")
+                PrintLine(1)
+                MsgBox("Could not find any .db2 database!")
+                FileClose(1)
+                Exit Sub
+            End If
 
             oJRO = CreateObject("JRO.JetEngine")
             iProgress = 0

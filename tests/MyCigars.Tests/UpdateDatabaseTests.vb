@@ -1,10 +1,11 @@
 Imports System.Text.RegularExpressions
+Imports System.Diagnostics
 Imports Mono.Data.Sqlite
 
 ''' <summary>
 ''' UpdateDatabase's jobs through frmUpdateDatabase's own code. The program works on the .db2 files
 ''' in its own folder (My.Application.Info.DirectoryPath), so each test puts its databases there and
-''' removes whatever it added.
+''' removes whatever it added, or starts a copy of the program in a folder of its own.
 ''' </summary>
 Public Class UpdateDatabaseTests
 
@@ -14,7 +15,7 @@ Public Class UpdateDatabaseTests
     Public Sub ListsTheDb2DatabasesInItsFolder()
         Dim before As String() = Directory.GetFiles(dir)
         Try
-            Dim db As String = MakeDatabase("UpdTest.db2")
+            Dim db As String = MakeDatabase(dir, "UpdTest.db2")
             File.WriteAllText(Path.Combine(dir, "UpdTest_20000101.bck"), "")
             Using frm As New UpdateDatabase.frmUpdateDatabase()
                 frm.Show()
@@ -32,7 +33,7 @@ Public Class UpdateDatabaseTests
     Public Sub StartCompactsEachDatabaseKeepingADatedBackupAndALog()
         Dim before As String() = Directory.GetFiles(dir)
         Try
-            Dim db As String = MakeDatabase("UpdTest.db2")
+            Dim db As String = MakeDatabase(dir, "UpdTest.db2")
             Dim sizeBefore As Long = New FileInfo(db).Length
             Using frm As New UpdateDatabase.frmUpdateDatabase()
                 frm.Show()
@@ -57,9 +58,60 @@ Public Class UpdateDatabaseTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub StartWithNoDatabaseInItsFolderSaysSoAndLogsIt()
+        Dim away As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+        Dim before As String() = Directory.GetFiles(dir)
+        For Each f As String In Directory.GetFiles(dir, "*.db2")
+            File.Move(f, Path.Combine(away, Path.GetFileName(f)))
+        Next
+        Try
+            Using frm As New UpdateDatabase.frmUpdateDatabase()
+                frm.Show()
+                Application.DoEvents()
+                AnswerNextMessage(DialogResult.OK)
+                frm.cmdStartUpdate.PerformClick()
+            End Using
+            Assert.Equal("Could not find any .db2 database!", LastMessage)
+            Assert.Contains("Could not find any .db2 database!", File.ReadAllText(Path.Combine(dir, "GarviRio_Net_Update_" & Now.ToString("yyyyMMdd") & ".txt")))
+        Finally
+            RemoveAddedFiles(before)
+            For Each f As String In Directory.GetFiles(away)
+                File.Move(f, Path.Combine(dir, Path.GetFileName(f)))
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StartCompactsEachDatabaseInAFolderWithADotInItsPath()
+        ' The program is started from its own copy in such a folder, and Start Update pressed by its key.
+        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString(), "john.doe")).FullName
+        File.Copy(GetType(UpdateDatabase.frmUpdateDatabase).Assembly.Location, Path.Combine(folder, "UpdateDatabase.exe"))
+        Dim sizeBefore As Long = New FileInfo(MakeDatabase(folder, "One.db2")).Length
+        MakeDatabase(folder, "Two.db2")
+        Application.DoEvents() ' the test's own windows of that name are gone
+        Dim program As Process = Process.Start(New ProcessStartInfo("mono", "UpdateDatabase.exe") With {.WorkingDirectory = folder, .UseShellExecute = False})
+        Try
+            Process.Start("sh", "-c ""xdotool windowfocus --sync $(xdotool search --sync --onlyvisible --name 'Directory Database') key alt+s""").WaitForExit()
+            Dim log As String = Path.Combine(folder, "GarviRio_Net_Update_" & Now.ToString("yyyyMMdd") & ".txt")
+            For i As Integer = 1 To 100
+                If File.Exists(log) AndAlso Regex.Matches(File.ReadAllText(log), "Compact OK").Count = 2 Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            For Each name As String In {"One", "Two"}
+                Assert.Equal(sizeBefore, New FileInfo(Path.Combine(folder, name & "_" & Now.ToString("yyyyMMdd") & ".bck")).Length)
+                Assert.True(New FileInfo(Path.Combine(folder, name & ".db2")).Length < sizeBefore)
+                Assert.Matches(Regex.Escape(Path.Combine(folder, name & ".db2")) & " +- Compact OK", File.ReadAllText(log))
+            Next
+        Finally
+            program.Kill()
+            Directory.Delete(Path.GetDirectoryName(folder), True)
+        End Try
+    End Sub
+
     ''' <summary>A database of 2000 rows of which all but 100 are deleted, so it has free space.</summary>
-    Private Function MakeDatabase(ByVal name As String) As String
-        Dim db As String = Path.Combine(dir, name)
+    Private Function MakeDatabase(ByVal folder As String, ByVal name As String) As String
+        Dim db As String = Path.Combine(folder, name)
         Using con As New SqliteConnection("Data Source=" & db)
             con.Open()
             Dim cmd As New SqliteCommand("CREATE TABLE t(id INTEGER PRIMARY KEY AUTOINCREMENT, v TEXT); " &
