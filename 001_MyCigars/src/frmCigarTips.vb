@@ -53,7 +53,7 @@ Public Class frmCigarTips
     ''' must follow the order of ? in the SQL. If Fill fails, the new dataset has no
     ''' CigarTipsCategory table.
     ''' </summary>
-    Private Sub SelectAllCategory()
+    Private Sub SelectAllCategory(ByVal cboLanguage As ComboBox)
         'Fill the DataSet.
         Try
             strSql = "SELECT * FROM CigarTipsCategory WHERE CStr(Language) = ?"
@@ -61,7 +61,7 @@ Public Class frmCigarTips
 
             dsCigarTipsCategory = New DataSet
             Dim adapter1 As New OleDbDataAdapter(strSql, ConCigars)
-            adapter1.SelectCommand.Parameters.AddWithValue("?", cboLanguage0.Text)
+            adapter1.SelectCommand.Parameters.AddWithValue("?", cboLanguage.Text)
             adapter1.Fill(dsCigarTipsCategory, "CigarTipsCategory")
         Catch
             MsgBox(Err.Description)
@@ -494,7 +494,7 @@ Public Class frmCigarTips
     Private Sub Me_Activate()
         'Populate the recordset
         LoadCountry()
-        SelectAllCategory()
+        SelectAllCategory(cboLanguage0)
 
         LoadList2()
         LoadList1()
@@ -537,7 +537,7 @@ Public Class frmCigarTips
     Private Sub cboLanguage0_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboLanguage0.SelectedIndexChanged
         On Error Resume Next
 
-        SelectAllCategory()
+        SelectAllCategory(cboLanguage0)
         LoadCategory()
 
         cboCategory0.SelectedIndex = 0
@@ -664,7 +664,7 @@ Public Class frmCigarTips
 
         List2.Items.Clear()
         List2_1.Items.Clear()
-        Call SelectAllCategory()
+        Call SelectAllCategory(cboLanguage2)
         Call LoadList2()
         ' An empty list raises on index 0; On Error Resume Next absorbs it, as in cboLanguage0.
         On Error Resume Next

@@ -55,6 +55,24 @@ Public Class TipsMailUpdateTests
     End Sub
 
     <Fact>
+    Public Sub CategoriesTabListsAddsAndDeletesInItsOwnLanguage()
+        Dim main As frmMyCigars = StartMain()
+        Db("INSERT INTO Country (Country, CountryLanguage) VALUES ('United Kingdom', 'English'), ('Norway', 'Norsk')")
+        Db("INSERT INTO CigarTipsCategory (Language, CategoryText) VALUES ('English', 'Cuban'), ('Norsk', 'Kubanske')")
+        Dim tips As frmCigarTips = OpenTips(main)
+        tips.Tab1.SelectedTab = tips.TabPage2
+        Application.DoEvents()
+        tips.cboLanguage2.SelectedItem = "Norsk"
+        Assert.Equal(New Object() {"Kubanske"}, tips.List2.Items.Cast(Of Object).ToArray())
+        tips.btnNewCategory.PerformClick()
+        AnswerNextMessage(DialogResult.Yes)
+        tips.btnDeleteCategory.PerformClick()
+        Assert.Equal(New Object() {"Kubanske"}, tips.List2.Items.Cast(Of Object).ToArray())
+        tips.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
     Public Sub TipMailedFromTheTipsScreenArrivesAtTheMailServer()
         Using mail As New StandIn("MailServer/mailserver.py", 25)
             Dim main As frmMyCigars = StartMain()
