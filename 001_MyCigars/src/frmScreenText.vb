@@ -178,6 +178,8 @@ Public Class frmScreenText
 			' The builder derives insert, update and delete commands from this table's SELECT;
 			' update and delete need a primary key or unique column in that table.
 			Dim cb As New OleDb.OleDbCommandBuilder(myAdapter)
+			' The row still holding the cursor keeps its edit pending until it is ended here.
+			Grid1.BindingContext(Grid1.DataSource, Grid1.DataMember).EndCurrentEdit()
 			myAdapter.Update(ds, tableName)
 
 		Catch ex As Exception

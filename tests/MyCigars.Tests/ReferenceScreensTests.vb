@@ -160,11 +160,10 @@ Public Class ReferenceScreensTests
         texts.Grid1.BeginEdit(True)
         texts.Grid1.EditingControl.Text = "Karakterer"
         texts.Grid1.EndEdit()
-        ' Leaving the row commits its edit, as a user does before pressing the save button.
-        texts.Grid1.BindingContext(texts.Grid1.DataSource, texts.Grid1.DataMember).EndCurrentEdit()
         texts.btnUpdateRecordset.PerformClick()
-        Assert.Equal({"Karakterer"}, Db("SELECT Form FROM frmRatings"))
         texts.Close()
+        Assert.Equal("Karakterer", CType(Open(main.mnuRatings, Function() Forms().frmRatings), Form).Text)
+        Forms().frmRatings.Close()
         main.Close()
     End Sub
 
