@@ -10,6 +10,10 @@ Public Class frmCountry
     ''' </summary>
     Dim boolFirst As Boolean = True
     Dim myDataRowsCommandBuilder As OleDbCommandBuilder
+    ''' <summary>
+    ''' The name of the country shown, as stored, so UpdateCountry can rename it to the name typed.
+    ''' </summary>
+    Dim strCountry As String
 
     Dim dsCountry As DataSet
     Dim dsPrivateSettings As DataSet
@@ -237,6 +241,7 @@ Public Class frmCountry
             If dsMyDataSet.Tables("Country").Rows.Count > 0 Then
                 With dsMyDataSet
                     Text1.Text = .Tables("Country").Rows(0).Item("Country").ToString
+                    strCountry = Text1.Text
                     Text2.Text = .Tables("Country").Rows(0).Item("Currency").ToString & ""
                     ' A non-numeric or null ExchangeRate throws here, which leaves Text4 to Text6
                     ' empty and shows no flag.
@@ -309,14 +314,20 @@ Public Class frmCountry
     End Sub
 
     ''' <summary>
-    ''' Changes are stored only here, on a selection change and on closing. The row is found by the
-    ''' name in Text1, and that name is never written back, so editing Text1 does not rename a
-    ''' country. An empty Text1 skips the save.
+    ''' Changes are stored only here, on a selection change, on New and on closing. The row shown is
+    ''' first renamed to the name in Text1 and then found by that name. An empty Text1 skips the save.
     ''' </summary>
     Private Sub UpdateCountry()
         Try
             If Len(Text1.Text) = 0 Then Exit Sub
             Dim command As OleDbCommand = New OleDbCommand("Select * from Country")
+            command.Connection = ConCigars
+            command.CommandText = "UPDATE Country SET [Country] = ? WHERE [Country] = ?"
+            command.Parameters.AddWithValue("@Country", Text1.Text)
+            command.Parameters.AddWithValue("@OldCountry", strCountry)
+            command.ExecuteNonQuery()
+            strCountry = Text1.Text
+            command = New OleDbCommand("Select * from Country")
             command.Connection = ConCigars
             ' OLE DB binds "?" markers by position, not by name, so the AddWithValue calls must
             ' stay in the same order as the markers.
@@ -336,9 +347,8 @@ Public Class frmCountry
     End Sub
 
     ''' <summary>
-    ''' This adds a placeholder row named "???" right away. Setting Text1 to that name makes the
-    ''' next UpdateCountry target this row. Clicking again adds another "???" row, and updates by
-    ''' name then reach all of them.
+    ''' This saves the country shown, then adds a placeholder row named "???" right away. The next
+    ''' UpdateCountry renames this row to the name typed in Text1.
     ''' </summary>
     Private Sub cmdNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNew.Click
         Dim myDataAdapter As OleDbDataAdapter
@@ -346,6 +356,7 @@ Public Class frmCountry
         Dim myNewRow As DataRow
         Dim myDataRowsCommandBuilder As OleDbCommandBuilder
 
+        UpdateCountry()
         ClearFields()
 
         Try
@@ -365,6 +376,7 @@ Public Class frmCountry
 
             LoadList2()
             Text1.Text = "???"
+            strCountry = Text1.Text
             Text1.Focus()
         Catch ex As Exception
             Debug.Print(CStr(Err.Number) & vbNewLine & ex.Message & vbNewLine & ex.StackTrace & " - cmdNew_Click")

@@ -80,18 +80,30 @@ Public Class ReferenceScreensTests
     End Sub
 
     <Fact>
-    Public Sub NewCountryIsStoredAndItsEditsAreSaved()
+    Public Sub CountriesNamedAndRenamedStayAfterARestartAndOfferTheirLanguages()
         Dim main As frmMyCigars = StartMain()
         Dim countries As frmCountry = Open(main.mnuCountry, Function() Forms().frmCountry)
         countries.TabControl1.SelectedTab = countries.TabPage2
-        countries.cmdNew.PerformClick()
-        countries.Text2.Text = "NOK"
-        countries.Text3.Text = "1.5"
-        countries.Text4.Text = "47"
-        countries.Text5.Text = "NO"
-        countries.Text6.Text = "Norsk"
+        For Each c As String() In {({"Cuba", "CUP", "0.5", "53", "CU", "Spanish"}), ({"Norway", "NOK", "1.5", "47", "NO", "Norsk"})}
+            countries.cmdNew.PerformClick()
+            countries.Text1.Text = c(0)
+            countries.Text2.Text = c(1)
+            countries.Text3.Text = c(2)
+            countries.Text4.Text = c(3)
+            countries.Text5.Text = c(4)
+            countries.Text6.Text = c(5)
+        Next
+        countries.List2.SelectedItem = "Cuba"
+        countries.Text1.Text = "Republic of Cuba"
         countries.Close()
-        Assert.Equal({"???|NOK|1.5|47|NO|Norsk"}, Db("SELECT Country || '|' || Currency || '|' || ExchangeRate || '|' || CountryPrefix || '|' || CountryFix || '|' || CountryLanguage FROM Country"))
+        main.Close()
+
+        main = Forms().frmMyCigars
+        main.Show()
+        countries = Open(main.mnuCountry, Function() Forms().frmCountry)
+        Assert.Equal(New Object() {"Norsk", "Spanish"}, countries.List1.Items.Cast(Of Object).ToArray())
+        Assert.Equal({"Norway|NOK|1.5|47|NO|Norsk", "Republic of Cuba|CUP|0.5|53|CU|Spanish"}, Db("SELECT Country || '|' || Currency || '|' || ExchangeRate || '|' || CountryPrefix || '|' || CountryFix || '|' || CountryLanguage FROM Country ORDER BY Country"))
+        countries.Close()
         main.Close()
     End Sub
 
