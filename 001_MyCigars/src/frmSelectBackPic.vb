@@ -15,7 +15,7 @@ Public Class frmSelectBackPic
                 frmUser.txtToolStrip1BackPicID.Text = CStr(CLng(List1_1.SelectedItem)) 'ButtonPictureID 
 
                 'Save backpicture as Picture1.jpg
-                Me.Picture1.Image.Save(My.Application.Info.DirectoryPath & "\Picture1.jpg")
+                Me.Picture1.Image.Save(IO.Path.Combine(My.Application.Info.DirectoryPath, "Picture1.jpg"))
 
                 'Update FormSetUp
                 strSql = "SELECT * FROM FormSetUp"
@@ -51,7 +51,7 @@ Public Class frmSelectBackPic
                 frmUser.txtButtonPictureID.Text = CStr(CLng(List1_1.SelectedItem)) 'ButtonPictureID 
 
                 'Save backpicture as Picture1.jpg
-                Me.Picture1.Image.Save(My.Application.Info.DirectoryPath & "\Picture1.jpg")
+                Me.Picture1.Image.Save(IO.Path.Combine(My.Application.Info.DirectoryPath, "Picture1.jpg"))
 
                 'Update FormSetUp
                 strSql = "SELECT * FROM FormSetUp"
@@ -80,7 +80,7 @@ Public Class frmSelectBackPic
                 frmUser.txtStatus1PictureID.Text = CStr(CLng(List1_1.SelectedItem)) 'StatusPictureID 
 
                 'Save backpicture as Picture1.jpg
-                Me.Picture1.Image.Save(My.Application.Info.DirectoryPath & "\Picture1.jpg")
+                Me.Picture1.Image.Save(IO.Path.Combine(My.Application.Info.DirectoryPath, "Picture1.jpg"))
 
                 strSql = "SELECT * FROM FormSetUp"
                 Dim da As New OleDb.OleDbDataAdapter(strSql, ConCigars)

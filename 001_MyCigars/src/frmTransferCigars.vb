@@ -410,7 +410,19 @@ Public Class frmTransferCigars
         SelectCountry()
         For intCount = 0 To dsCigarFrom.Tables("CigarFrom").Rows.Count - 1
             Me.ProgressBar1.Value = Me.ProgressBar1.Value + 1
-            WriteTransferCigars()
+            WriteTransferCigars(intCount)
+        Next
+    End Sub
+    ''' <summary>
+    ''' Same pattern as WriteCountry, using the group selection.
+    ''' </summary>
+    Private Sub WriteGroup()
+        Dim intCount As Integer
+
+        SelectGroup()
+        For intCount = 0 To dsCigarFrom.Tables("CigarFrom").Rows.Count - 1
+            Me.ProgressBar1.Value = Me.ProgressBar1.Value + 1
+            WriteTransferCigars(intCount)
         Next
     End Sub
     Private Sub WriteDatabaseType(ByVal sType As String)
@@ -427,17 +439,17 @@ Public Class frmTransferCigars
         SelectLanguage()
         For intCount = 0 To dsCigarFrom.Tables("CigarFrom").Rows.Count - 1
             Me.ProgressBar1.Value = Me.ProgressBar1.Value + 1
-            WriteTransferCigars()
+            WriteTransferCigars(intCount)
         Next
 
     End Sub
 
     ''' <summary>
-    ''' Builds one new Cigars record from the first row of dsCigarFrom and saves it. It returns True
+    ''' Builds one new Cigars record from row intRow of dsCigarFrom and saves it. It returns True
     ''' once the update succeeds. On any exception it shows the message and returns False, and
     ''' nothing is written for that call.
     ''' </summary>
-    Private Function WriteTransferCigars() As Boolean
+    Private Function WriteTransferCigars(ByVal intRow As Integer) As Boolean
 
         Try
             ' The full Cigars table is filled so that NewRow has every column and the command
@@ -456,46 +468,46 @@ Public Class frmTransferCigars
 
             ' ToString turns a DBNull value into an empty string, so text columns never receive
             ' DBNull.
-            dr("CigarLanguage") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarLanguage").ToString & ""
-            dr("CigarCountry") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarCountry").ToString & ""
-            dr("CigarGroup") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarGroup").ToString & ""
+            dr("CigarLanguage") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarLanguage").ToString & ""
+            dr("CigarCountry") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarCountry").ToString & ""
+            dr("CigarGroup") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarGroup").ToString & ""
             ' ID, price and stock columns go through CLng, CDbl or CInt. A DBNull value there
             ' throws, which skips the whole record through the catch. CInt also throws when a
             ' stock value is outside the Int32 range.
-            dr("CigarGroupID") = CLng(dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarGroupID"))
-            dr("CigarBrand") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarBrand").ToString & ""
-            dr("CigarBrandID") = CLng(dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarBrandID"))
-            dr("CigarType") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarType").ToString & ""
-            dr("CigarTypeID") = CLng(dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarTypeID"))
-            dr("CigarName") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarName").ToString & ""
-            dr("CigarRating") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarRating").ToString & ""
-            dr("CigarRingSize") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarRingSize").ToString
-            dr("CigarRingSizeDim") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarRingSizeDim").ToString & ""
-            dr("CigarSize") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarSize").ToString & ""
-            dr("CigarSizeDim") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarSizeDim").ToString & ""
-            dr("CigarColor") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarColor").ToString & ""
-            dr("CigarFlavor") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarFlavor").ToString & ""
-            dr("CigarCrafted") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarCrafted").ToString & ""
-            dr("CigarStore") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarStore").ToString & ""
-            dr("CigarStoreID") = CLng(dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarStoreID"))
-            dr("CigarPurchasePrice") = CDbl(dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarPurchasePrice"))
-            dr("CigarPurchasePriceDim") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarPurchasePriceDim").ToString & ""
-            dr("CigarStoreComments") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarStoreComments").ToString & ""
+            dr("CigarGroupID") = CLng(dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarGroupID"))
+            dr("CigarBrand") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarBrand").ToString & ""
+            dr("CigarBrandID") = CLng(dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarBrandID"))
+            dr("CigarType") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarType").ToString & ""
+            dr("CigarTypeID") = CLng(dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarTypeID"))
+            dr("CigarName") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarName").ToString & ""
+            dr("CigarRating") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarRating").ToString & ""
+            dr("CigarRingSize") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarRingSize").ToString
+            dr("CigarRingSizeDim") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarRingSizeDim").ToString & ""
+            dr("CigarSize") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarSize").ToString & ""
+            dr("CigarSizeDim") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarSizeDim").ToString & ""
+            dr("CigarColor") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarColor").ToString & ""
+            dr("CigarFlavor") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarFlavor").ToString & ""
+            dr("CigarCrafted") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarCrafted").ToString & ""
+            dr("CigarStore") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarStore").ToString & ""
+            dr("CigarStoreID") = CLng(dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarStoreID"))
+            dr("CigarPurchasePrice") = CDbl(dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarPurchasePrice"))
+            dr("CigarPurchasePriceDim") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarPurchasePriceDim").ToString & ""
+            dr("CigarStoreComments") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarStoreComments").ToString & ""
             ' Dates are copied only when IsDate accepts the value, and are written as text in
             ' m_strDateFormat. Otherwise the column keeps the new row's default.
-            If IsDate(dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarLastSmoked")) Then dr("CigarLastSmoked") = Format(dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarLastSmoked"), m_strDateFormat)
-            dr("CigarComments") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarComments").ToString & ""
-            dr("CigarHistory") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarHistory").ToString & ""
-            dr("CigarHistoryAuthor") = dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarHistoryAuthor").ToString & ""
-            dr("CigarsInStock") = CInt(dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarsInStock"))
-            If IsDate(dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarDateInDatabase")) Then dr("CigarDateInDatabase") = Format(dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarDateInDatabase"), m_strDateFormat)
+            If IsDate(dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarLastSmoked")) Then dr("CigarLastSmoked") = Format(CDate(dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarLastSmoked")), m_strDateFormat)
+            dr("CigarComments") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarComments").ToString & ""
+            dr("CigarHistory") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarHistory").ToString & ""
+            dr("CigarHistoryAuthor") = dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarHistoryAuthor").ToString & ""
+            dr("CigarsInStock") = CInt(dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarsInStock"))
+            If IsDate(dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarDateInDatabase")) Then dr("CigarDateInDatabase") = Format(CDate(dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarDateInDatabase")), m_strDateFormat)
 
             Dim b() As Byte
             ' DBNull gives an empty string here, while a byte array gives its type name. So in
             ' practice this tests whether a picture is present.
-            If dsCigarFrom.Tables("CigarFrom").Rows(0).Item("CigarLabelPicture").ToString <> "" Then
+            If dsCigarFrom.Tables("CigarFrom").Rows(intRow).Item("CigarLabelPicture").ToString <> "" Then
 
-                b = dsCigarFrom.Tables("CigarFrom").Rows(0)("CigarLabelPicture")
+                b = dsCigarFrom.Tables("CigarFrom").Rows(intRow)("CigarLabelPicture")
                 Dim ms As New IO.MemoryStream(b)
                 Dim img As Image = System.Drawing.Image.FromStream(ms)
                 ImageFrom.Image = img
@@ -509,8 +521,8 @@ Public Class frmTransferCigars
                 ' The stored bytes are what Save writes for the image now in ImageFrom, not the
                 ' original column bytes. The temporary file in m_Path is overwritten on every
                 ' call.
-                Me.ImageFrom.Image.Save(m_Path & "\TempPicture.jpeg")
-                Dim fs2 As New FileStream(m_Path & "\TempPicture.jpeg", FileMode.Open, FileAccess.Read, FileShare.Read)
+                Me.ImageFrom.Image.Save(IO.Path.Combine(m_Path, "TempPicture.jpeg"))
+                Dim fs2 As New FileStream(IO.Path.Combine(m_Path, "TempPicture.jpeg"), FileMode.Open, FileAccess.Read, FileShare.Read)
                 ' VB declares the upper bound, so the bound is Length - 1. For example, a
                 ' 2048-byte file gives indices 0 to 2047.
                 Dim imageData2(CInt(fs2.Length - 1)) As Byte
@@ -543,7 +555,7 @@ Public Class frmTransferCigars
             SelectType()
             For intCount = 0 To dsCigarFrom.Tables("CigarFrom").Rows.Count - 1
                 Me.ProgressBar1.Value = Me.ProgressBar1.Value + 1
-                WriteTransferCigars()
+                WriteTransferCigars(intCount)
             Next
         Else
             Beep()
@@ -593,7 +605,6 @@ Public Class frmTransferCigars
     End Sub
 
     Private Sub btnStart3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart3.Click
-        Dim Rtn As Boolean
         Me.lblDone.Visible = False
 
         If Len(cboDatabase0.Text) = 0 Then
@@ -602,13 +613,9 @@ Public Class frmTransferCigars
         End If
         Me.ProgressBar1.Value = 0
         Me.ProgressBar1.Visible = True
-        ' Makes one WriteTransferCigars call. When it returns False, the progress bar stays
-        ' visible and the done label stays hidden.
-        Rtn = WriteTransferCigars()
-        If Rtn = True Then
-            Me.ProgressBar1.Visible = False
-            Me.lblDone.Visible = True
-        End If
+        WriteType()
+        Me.ProgressBar1.Visible = False
+        Me.lblDone.Visible = True
 
     End Sub
 
@@ -623,7 +630,7 @@ Public Class frmTransferCigars
         Me.ProgressBar1.Value = 0
         Me.ProgressBar1.Visible = True
         ' Writes a single record, built from the first row of dsCigarFrom.
-        Rtn = WriteTransferCigars()
+        Rtn = WriteTransferCigars(0)
         If Rtn = True Then
             Me.ProgressBar1.Visible = False
             Me.lblDone.Visible = True
@@ -799,7 +806,6 @@ Public Class frmTransferCigars
     End Sub
 
     Private Sub btnStart5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart5.Click
-        Dim Rtn As Boolean
         Me.lblDone.Visible = False
 
         If Len(cboDatabase0.Text) = 0 Then
@@ -808,11 +814,9 @@ Public Class frmTransferCigars
         End If
         Me.ProgressBar1.Value = 0
         Me.ProgressBar1.Visible = True
-        Rtn = WriteTransferCigars()
-        If Rtn = True Then
-            Me.ProgressBar1.Visible = False
-            Me.lblDone.Visible = True
-        End If
+        WriteGroup()
+        Me.ProgressBar1.Visible = False
+        Me.lblDone.Visible = True
     End Sub
 
     ''' <summary>

@@ -223,18 +223,38 @@ Public Class ReferenceScreensTests
     End Sub
 
     <Fact>
-    Public Sub TransferWritesTheChosenCigarAsANewRow()
+    Public Sub TransferWritesEachSelectedCigarOnceAsANewRow()
         Dim main As frmMyCigars = StartMain()
-        Db("INSERT INTO Cigars (CigarName, CigarTypeID, CigarsInStock) VALUES ('Montecristo No. 4', 2, 5), ('Partagas D4', 2, 3)")
+        Dim label As New MemoryStream()
+        Using b As New Drawing.Bitmap(6, 4)
+            b.Save(label, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim smoked As String = Format(New Date(2024, 3, 15), m_strDateFormat)
+        Db("INSERT INTO Country (Country, CountryLanguage) VALUES ('Cuba', 'Spanish'), ('Nicaragua', 'English')")
+        Db("INSERT INTO CigarType (CigarType) VALUES ('Corona'), ('Robusto')")
+        Db("INSERT INTO CigarGroup (CigarGroup) VALUES ('Mild'), ('Strong')")
+        Db("INSERT INTO Cigars (CigarName, CigarLanguage, CigarCountry, CigarTypeID, CigarGroupID) VALUES ('Alpha', 'Spanish', 'Cuba', 1, 1), " &
+           "('Bravo', 'Spanish', 'Nicaragua', 2, 2), ('Charlie', 'English', 'Cuba', 2, 1), ('Delta', 'English', 'Nicaragua', 1, 2)")
+        Db("UPDATE Cigars SET CigarLastSmoked = ?, CigarDateInDatabase = ?, CigarLabelPicture = ?", smoked, smoked, label.ToArray())
         ' The program is started in its own folder, where the transfer opens the databases by name.
         Dim folder As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = m_Path
         Dim transfer As frmTransferCigars = Open(main.mnuTransferCigars, Function() Forms().frmTransferCigars)
         transfer.cboDatabase0.SelectedIndex = 0
         transfer.cboDatabase1.SelectedIndex = 0
-        transfer.cboDrinks0.SelectedItem = "Partagas D4"
-        transfer.btnStart4.PerformClick()
-        Assert.Equal({"Montecristo No. 4|5", "Partagas D4|3", "Partagas D4|3"}, Db("SELECT CigarName || '|' || CigarsInStock FROM Cigars ORDER BY CigarCounter"))
+        Dim ways = {Tuple.Create(transfer.cboLanguage0, "Spanish", transfer.btnStart1, {"Alpha", "Bravo"}),
+                    Tuple.Create(transfer.cboCountry0, "Nicaragua", transfer.btnStart2, {"Bravo", "Delta"}),
+                    Tuple.Create(transfer.cboType0, "Robusto", transfer.btnStart3, {"Bravo", "Charlie"}),
+                    Tuple.Create(transfer.cboGroup0, "Mild", transfer.btnStart5, {"Alpha", "Charlie"}),
+                    Tuple.Create(transfer.cboDrinks0, "Delta", transfer.btnStart4, {"Delta"})}
+        For Each way In ways
+            way.Item1.SelectedItem = way.Item2
+            way.Item3.PerformClick()
+            ' Each selected cigar once as a new row, with its dates and label picture.
+            Assert.Equal(way.Item4.Select(Function(n) n & "|" & smoked & "|" & smoked & "|1"),
+                         Db("SELECT CigarName || '|' || CigarLastSmoked || '|' || CigarDateInDatabase || '|' || (CigarLabelPicture IS NOT NULL) FROM Cigars WHERE CigarCounter > 4 ORDER BY CigarName"))
+            Db("DELETE FROM Cigars WHERE CigarCounter > 4")
+        Next
         transfer.Close()
         Environment.CurrentDirectory = folder
         main.Close()
