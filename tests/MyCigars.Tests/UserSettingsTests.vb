@@ -110,6 +110,31 @@ Public Class UserSettingsTests
     End Sub
 
     <Fact>
+    Public Sub NameTypedForAPictureIsKeptWhenAnotherIsImported()
+        Dim main As frmMyCigars = StartMain()
+        Dim user As frmUser = OpenUser(main)
+        user.Tab1.SelectedTab = user.TabPage5
+        Import(user, PictureFile("red.png", Color.Red))
+        user.txtBackPictureName.Text = "Sunset"
+        Import(user, PictureFile("blue.png", Color.Blue))
+        user.txtBackPictureName.Text = "Sky"
+        Dim green As String = PictureFile("green.png", Color.Green)
+        Import(user, green)
+        Assert.Equal({green, "Sky", "Sunset"}, user.List3.Items.Cast(Of String)())
+        user.Close()
+        main.Close()
+
+        main = MyCigars.My.MyProject.Forms.frmMyCigars
+        main.Show()
+        Application.DoEvents()
+        user = OpenUser(main)
+        Assert.Equal({green, "Sky", "Sunset"}, user.List3.Items.Cast(Of String)())
+        Assert.Equal({"Sunset", "Sky", green}, Db("SELECT PictureName FROM ButtonPictures ORDER BY ButtonPictureID"))
+        user.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
     Public Sub NewPictureRecordTakesTheNameTypedAndIsListedOnce()
         Dim main As frmMyCigars = StartMain()
         Db("INSERT INTO ButtonPictures (PictureName, ButtonPicture) VALUES ('Sky', ?)", PictureBytes(Color.Blue))
@@ -126,7 +151,7 @@ Public Class UserSettingsTests
     End Sub
 
     <Fact>
-    Public Sub PictureChosenForToolstripButtonsAndStatusBarIsStoredAndShown()
+    Public Sub PictureChosenForToolstripButtonsAndStatusBarIsStoredAndShownAgainAfterARestart()
         Dim main As frmMyCigars = StartMain()
         Db("INSERT INTO ButtonPictures (PictureName, ButtonPicture) VALUES ('Sky', ?)", PictureBytes(Color.Blue))
         Dim user As frmUser = OpenUser(main)
@@ -144,7 +169,21 @@ Public Class UserSettingsTests
         Assert.NotNull(user.Status1.BackgroundImage)
         Assert.True(CType(main.picButtonBackPicture.Image, Bitmap).GetPixel(5, 5).B > 200)
         user.Close()
+        AssertToolStripAndStatusPicturesShown(OpenUser(main))
+        MyCigars.My.MyProject.Forms.frmUser.Close()
         main.Close()
+
+        main = MyCigars.My.MyProject.Forms.frmMyCigars
+        main.Show()
+        Application.DoEvents()
+        AssertToolStripAndStatusPicturesShown(OpenUser(main))
+        MyCigars.My.MyProject.Forms.frmUser.Close()
+        main.Close()
+    End Sub
+
+    Private Shared Sub AssertToolStripAndStatusPicturesShown(ByVal user As frmUser)
+        Assert.True(CType(user.ToolStrip1.BackgroundImage, Bitmap).GetPixel(5, 5).B > 200)
+        Assert.True(CType(user.Status1.BackgroundImage, Bitmap).GetPixel(5, 5).B > 200)
     End Sub
 
     Private Shared Function OpenUser(ByVal main As frmMyCigars) As frmUser
