@@ -17,24 +17,22 @@ Public Class frmMyCigars
             With dsColor.Tables("FormSetUp").Rows(0)
                 Me.BackColor = SelectColors(.Item("FormBackColor").ToString)
                 MenuStrip1.ForeColor = SelectColors(.Item("FormTextForeColor").ToString)
-                ShowButtonPicture(.Item("ButtonPictureID").ToString)
+                picButtonBackPicture.Image = ReadPicture(.Item("ButtonPictureID").ToString)
             End With
         End If
     End Sub
 
-    Private Sub ShowButtonPicture(ByVal strPictureID As String)
+    ''' <summary>The picture of a ButtonPictures ID, or Nothing when there is none.</summary>
+    Friend Function ReadPicture(ByVal strPictureID As String) As Image
         strSql = "SELECT * FROM ButtonPictures WHERE CLng(ButtonPictureID) = ?"
         Dim daPicture As New OleDb.OleDbDataAdapter(strSql, ConCigars)
         daPicture.SelectCommand.Parameters.AddWithValue("?", Val(strPictureID))
         Dim dsPicture As New DataSet
         daPicture.Fill(dsPicture, "ButtonPictures")
-        picButtonBackPicture.Image = Nothing
-        If dsPicture.Tables("ButtonPictures").Rows.Count > 0 Then
-            If Not IsDBNull(dsPicture.Tables("ButtonPictures").Rows(0).Item("ButtonPicture")) Then
-                picButtonBackPicture.Image = Image.FromStream(New MemoryStream(CType(dsPicture.Tables("ButtonPictures").Rows(0).Item("ButtonPicture"), Byte())))
-            End If
-        End If
-    End Sub
+        If dsPicture.Tables("ButtonPictures").Rows.Count = 0 Then Return Nothing
+        If IsDBNull(dsPicture.Tables("ButtonPictures").Rows(0).Item("ButtonPicture")) Then Return Nothing
+        Return Image.FromStream(New MemoryStream(CType(dsPicture.Tables("ButtonPictures").Rows(0).Item("ButtonPicture"), Byte())))
+    End Function
 
     Private Sub ReadMyRecord()
         strSql = "SELECT * FROM MyRecord WHERE CLng(RecID) = ?"

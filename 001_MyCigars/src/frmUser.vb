@@ -493,23 +493,11 @@ Partial Public Class frmUser
 			tsItem.ForeColor = SelectColors(cboToolStrip1Color.Text)
 		Next
 		cmdButtonSetUp.BackgroundImage = frmMyCigars.picButtonBackPicture.Image
-		ToolStrip1.BackgroundImage = ReadPicture(txtToolStrip1BackPicID.Text)
-		Status1.BackgroundImage = ReadPicture(txtStatus1PictureID.Text)
+		ToolStrip1.BackgroundImage = frmMyCigars.ReadPicture(txtToolStrip1BackPicID.Text)
+		Status1.BackgroundImage = frmMyCigars.ReadPicture(txtStatus1PictureID.Text)
 		ToolStripStatusLabel1.BackgroundImage = Status1.BackgroundImage
 		ToolStripStatusLabel2.BackgroundImage = Status1.BackgroundImage
 	End Sub
-
-	''' <summary>The picture of a ButtonPictures ID, or Nothing when there is none.</summary>
-	Private Function ReadPicture(ByVal strPictureID As String) As Image
-		strSql = "SELECT * FROM ButtonPictures WHERE CLng(ButtonPictureID) = ?"
-		Dim daPicture As New OleDbDataAdapter(strSql, ConCigars)
-		daPicture.SelectCommand.Parameters.AddWithValue("@ButtonPictureID", Val(strPictureID))
-		Dim dsPicture As New DataSet
-		daPicture.Fill(dsPicture, "Pictures")
-		If dsPicture.Tables("Pictures").Rows.Count = 0 Then Return Nothing
-		If IsDBNull(dsPicture.Tables("Pictures").Rows(0)("ButtonPicture")) Then Return Nothing
-		Return Image.FromStream(New MemoryStream(CType(dsPicture.Tables("Pictures").Rows(0)("ButtonPicture"), Byte())))
-	End Function
 
 	''' <summary>
 	''' The fields back into MyRecord row 1 and the FormSetUp row, both read again first, since
