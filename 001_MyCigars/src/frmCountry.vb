@@ -320,14 +320,12 @@ Public Class frmCountry
     Private Sub UpdateCountry()
         Try
             If Len(Text1.Text) = 0 Then Exit Sub
-            Dim command As OleDbCommand = New OleDbCommand("Select * from Country")
-            command.Connection = ConCigars
-            command.CommandText = "UPDATE Country SET [Country] = ? WHERE [Country] = ?"
-            command.Parameters.AddWithValue("@Country", Text1.Text)
-            command.Parameters.AddWithValue("@OldCountry", strCountry)
-            command.ExecuteNonQuery()
+            Dim rename As New OleDbCommand("UPDATE Country SET [Country] = ? WHERE [Country] = ?", ConCigars)
+            rename.Parameters.AddWithValue("@Country", Text1.Text)
+            rename.Parameters.AddWithValue("@OldCountry", strCountry)
+            rename.ExecuteNonQuery()
             strCountry = Text1.Text
-            command = New OleDbCommand("Select * from Country")
+            Dim command As OleDbCommand = New OleDbCommand("Select * from Country")
             command.Connection = ConCigars
             ' OLE DB binds "?" markers by position, not by name, so the AddWithValue calls must
             ' stay in the same order as the markers.

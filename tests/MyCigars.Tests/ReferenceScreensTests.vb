@@ -110,11 +110,7 @@ Public Class ReferenceScreensTests
     <Fact>
     Public Sub DeletedFlagIsNotShownAgain()
         Dim main As frmMyCigars = StartMain()
-        Dim flag As New MemoryStream()
-        Using b As New Drawing.Bitmap(6, 4)
-            b.Save(flag, Drawing.Imaging.ImageFormat.Png)
-        End Using
-        Dim hex As String = BitConverter.ToString(flag.ToArray()).Replace("-", "")
+        Dim hex As String = BitConverter.ToString(SmallPicture()).Replace("-", "")
         Db("INSERT INTO Country (Country, CountryFlag) VALUES ('Cuba', X'" & hex & "'), ('Norway', X'" & hex & "')")
         Dim countries As frmCountry = Open(main.mnuCountry, Function() Forms().frmCountry)
         countries.TabControl1.SelectedTab = countries.TabPage2
@@ -236,17 +232,13 @@ Public Class ReferenceScreensTests
     <Fact>
     Public Sub TransferWritesEachSelectedCigarOnceAsANewRow()
         Dim main As frmMyCigars = StartMain()
-        Dim label As New MemoryStream()
-        Using b As New Drawing.Bitmap(6, 4)
-            b.Save(label, Drawing.Imaging.ImageFormat.Png)
-        End Using
         Dim smoked As String = Format(New Date(2024, 3, 15), m_strDateFormat)
         Db("INSERT INTO Country (Country, CountryLanguage) VALUES ('Cuba', 'Spanish'), ('Nicaragua', 'English')")
         Db("INSERT INTO CigarType (CigarType) VALUES ('Corona'), ('Robusto')")
         Db("INSERT INTO CigarGroup (CigarGroup) VALUES ('Mild'), ('Strong')")
         Db("INSERT INTO Cigars (CigarName, CigarLanguage, CigarCountry, CigarTypeID, CigarGroupID) VALUES ('Alpha', 'Spanish', 'Cuba', 1, 1), " &
            "('Bravo', 'Spanish', 'Nicaragua', 2, 2), ('Charlie', 'English', 'Cuba', 2, 1), ('Delta', 'English', 'Nicaragua', 1, 2)")
-        Db("UPDATE Cigars SET CigarLastSmoked = ?, CigarDateInDatabase = ?, CigarLabelPicture = ?", smoked, smoked, label.ToArray())
+        Db("UPDATE Cigars SET CigarLastSmoked = ?, CigarDateInDatabase = ?, CigarLabelPicture = ?", smoked, smoked, SmallPicture())
         ' The program is started in its own folder, where the transfer opens the databases by name.
         Dim folder As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = m_Path
@@ -270,5 +262,13 @@ Public Class ReferenceScreensTests
         Environment.CurrentDirectory = folder
         main.Close()
     End Sub
+
+    ''' <summary>The bytes of a small PNG picture.</summary>
+    Private Function SmallPicture() As Byte()
+        Using b As New Drawing.Bitmap(6, 4), stream As New MemoryStream()
+            b.Save(stream, Drawing.Imaging.ImageFormat.Png)
+            Return stream.ToArray()
+        End Using
+    End Function
 
 End Class
