@@ -73,7 +73,7 @@ Module GMailCode
 
             Dim smtp As New SmtpClient
             smtp.Credentials = New Net.NetworkCredential(SendFromEmail, YahooPassword)
-            smtp.Port = 465
+            smtp.Port = 587
             smtp.Host = "smtp.mail.yahoo.com"
             smtp.EnableSsl = True
             smtp.Send(thisMessage)

@@ -152,7 +152,7 @@ Public Class frmUpdate
 
     Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownload.Click
         Try
-            My.Computer.Network.DownloadFile("http://www.updates.example/downloads/MyCigars_Net.zip", (m_Path) & "\MyCigars_Net.zip", "anonymous", "")
+            My.Computer.Network.DownloadFile("http://www.updates.example/downloads/MyCigars_Net.zip", (m_Path) & "\MyCigars_Net.zip", "anonymous", "", False, 100000, True)
             Text1.Text = Text1.Text & vbCrLf & "Downloaded file sucessfully, please exit this program and un-zip the file " & m_Path & "\MyCigars_Net.zip to the same directory!"
         Catch
             Text1.Text = Text1.Text & vbCrLf & Err.Description

@@ -103,9 +103,9 @@ Module mCigar
             Return "Microsoft Windows XP"
         ElseIf iMajor = 5 And iMinor = 2 Then
             Return "Microsoft Server 2003"
-        ElseIf iMajor = 6 Then
+        ElseIf iMajor = 6 And iMinor = 0 Then
             Return "Microsoft Windows Vista"
-        ElseIf iMajor = 7 Then
+        ElseIf iMajor = 6 And iMinor = 1 Then
             Return "Microsoft Windows 7"
         Else
             Return "Unknown System"
@@ -189,6 +189,7 @@ Module mCigar
         gr1.DrawImage(bm0, 0, 0, bm1.Width + 1, bm1.Height + 1)
         ' Display the result.
         picDest.Image = bm1
+        gr1.Dispose()
     End Sub
 
     Public Function IsLanguagePresent(ByVal strRecord As String, ByVal strLanguage As String) As Boolean

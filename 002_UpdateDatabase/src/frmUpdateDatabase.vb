@@ -109,7 +109,7 @@ Friend Class frmUpdateDatabase
         sSize = GetFileSize(sTemp)
         Try
             ' The live .db2 is moved to the dated backup name first. If the compact below fails,
-            ' the file stays under that backup name and no .db2 is left in its place.
+            ' the Catch gives it its .db2 name back.
             Rename(sTemp, sNewDatabasePath)
             ' The compacted copy is written to the undated .bck name and only renamed back to .db2
             ' once the compact has succeeded.
@@ -132,6 +132,7 @@ Friend Class frmUpdateDatabase
             DatabaseCompact = 0
 
         Catch ex As Exception
+            If Not File.Exists(sTemp) Then Rename(sNewDatabasePath, sTemp)
             PrintLine(1, sTemp & " - " & ex.Message)
             PrintLine(1)
             Err.Clear()
@@ -212,6 +213,8 @@ Friend Class frmUpdateDatabase
             Beep()
             PrintLine(1, "Error: " & err.Message)
             PrintLine(1)
+            FileClose(1)
+            oJRO = Nothing
         End Try
     End Sub
 

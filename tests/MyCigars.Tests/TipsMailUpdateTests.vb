@@ -158,7 +158,7 @@ Public Class TipsMailUpdateTests
         Using web As New StandIn("UpdateServer/updateserver.py", 80, Path.Combine(Stubs, "updates"))
             Dim main As frmMyCigars = StartMain()
             Dim zip As String = Path.Combine(m_Path, "MyCigars_Net.zip")
-            File.Delete(zip)
+            File.WriteAllText(zip, "an earlier update")
             Dim upd As frmUpdate = OpenUpdate(main)
             Assert.Contains("Major: 1     Minor: 0     Revision: 1", upd.Text1.Text)
             Assert.True(upd.btnDownload.Enabled)

@@ -59,6 +59,24 @@ Public Class UpdateDatabaseTests
     End Sub
 
     <Fact>
+    Public Sub DatabaseThatFailsToCompactKeepsItsNameAndContent()
+        Dim before As String() = Directory.GetFiles(dir)
+        Try
+            Dim db As String = Path.Combine(dir, "UpdTest.db2")
+            File.WriteAllText(db, "not a database")
+            Using frm As New UpdateDatabase.frmUpdateDatabase()
+                frm.Show()
+                Application.DoEvents()
+                frm.cmdStartUpdate.PerformClick()
+            End Using
+            Assert.Equal("not a database", File.ReadAllText(db))
+            Assert.Contains(db & " - ", File.ReadAllText(Path.Combine(dir, "GarviRio_Net_Update_" & Now.ToString("yyyyMMdd") & ".txt")))
+        Finally
+            RemoveAddedFiles(before)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub StartWithNoDatabaseInItsFolderSaysSoAndLogsIt()
         Dim away As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
         Dim before As String() = Directory.GetFiles(dir)
