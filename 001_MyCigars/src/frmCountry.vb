@@ -243,9 +243,8 @@ Public Class frmCountry
                     Text1.Text = .Tables("Country").Rows(0).Item("Country").ToString
                     strCountry = Text1.Text
                     Text2.Text = .Tables("Country").Rows(0).Item("Currency").ToString & ""
-                    ' A non-numeric or null ExchangeRate throws here, which leaves Text4 to Text6
-                    ' empty and shows no flag.
-                    Text3.Text = CStr(CDbl(.Tables("Country").Rows(0)("ExchangeRate")))
+                    ' A null ExchangeRate shows as an empty box.
+                    Text3.Text = .Tables("Country").Rows(0)("ExchangeRate").ToString
                     Text4.Text = .Tables("Country").Rows(0).Item("CountryPrefix").ToString
                     Text5.Text = .Tables("Country").Rows(0).Item("CountryFix").ToString & ""
                     Text6.Text = .Tables("Country").Rows(0).Item("CountryLanguage").ToString & ""
@@ -282,8 +281,8 @@ Public Class frmCountry
                 ' initialize memory stream
                 MemStream = New MemoryStream(BLOBData)
 
-                ' initialize bitmap instance
-                Dim MyBitmap = New Bitmap(MemStream)
+                ' initialize bitmap instance, a copy that does not need the stream any more
+                Dim MyBitmap = New Bitmap(New Bitmap(MemStream))
 
                 ' close memory stream
                 MemStream.Close()
@@ -331,10 +330,9 @@ Public Class frmCountry
             ' stay in the same order as the markers.
             command.CommandText = "UPDATE Country SET [Currency] = ?, ExchangeRate = ?, CountryPrefix = ?, CountryFix = ?, CountryLanguage = ? WHERE [Country] = ?"
             command.Parameters.AddWithValue("@Currency", Text2.Text)
-            ' CDbl and CInt throw on empty or non-numeric text. The Catch then drops the whole
-            ' update, not just that field.
-            command.Parameters.AddWithValue("@ExchangeRate", CDbl(Text3.Text))
-            command.Parameters.AddWithValue("@CountryPrefix", CInt(Text4.Text))
+            ' Empty or non-numeric text is stored as 0, so the other fields are still saved.
+            command.Parameters.AddWithValue("@ExchangeRate", If(IsNumeric(Text3.Text), CDbl(Text3.Text), 0))
+            command.Parameters.AddWithValue("@CountryPrefix", If(IsNumeric(Text4.Text), CInt(Text4.Text), 0))
             command.Parameters.AddWithValue("@CountryFix", Text5.Text)
             command.Parameters.AddWithValue("@CountryLanguage", Text6.Text)
             command.Parameters.AddWithValue("@Country", Text1.Text)
@@ -385,8 +383,8 @@ Public Class frmCountry
         Dim myDataAdapter As New OleDbDataAdapter
         Dim dsMyDataSet As New DataSet
 
-        ' Picking the language already in use just closes the form.
-        If List1.SelectedItem.ToString = m_FileExt Then
+        ' Picking no language or the language already in use just closes the form.
+        If List1.SelectedItem Is Nothing OrElse List1.SelectedItem.ToString = m_FileExt Then
             Me.Close()
             Exit Sub
         End If
@@ -532,7 +530,7 @@ Public Class frmCountry
             Dim command As OleDbCommand
 
             With Cmd1
-                .ShowDialog()
+                If .ShowDialog() <> DialogResult.OK Then Exit Sub
 
                 If Len(.FileName) = 0 Then Exit Sub
 
@@ -543,6 +541,7 @@ Public Class frmCountry
                 ' which holds 1024 bytes.
                 ReDim imageData(fs.Length - 1)
                 fs.Read(imageData, 0, imageData.Length)
+                fs.Close()
 
 
                 command = New OleDbCommand("Select * from Country")
@@ -583,9 +582,8 @@ Public Class frmCountry
     Private Sub cmdCopyPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCopyPic.Click
         ' copy the Picture to the Clipbard
         My.Computer.Clipboard.Clear()
-        ' SetImage needs a picture in Picture1. With none it throws, and this handler has no
-        ' Catch.
-        My.Computer.Clipboard.SetImage(Picture1.Image)
+        ' SetImage needs a picture in Picture1. With none only the clipboard is cleared.
+        If Picture1.Image IsNot Nothing Then My.Computer.Clipboard.SetImage(Picture1.Image)
     End Sub
 
     Private Sub cmdPastePic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPastePic.Click

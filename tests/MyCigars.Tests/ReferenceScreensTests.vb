@@ -126,6 +126,64 @@ Public Class ReferenceScreensTests
     End Sub
 
     <Fact>
+    Public Sub CountryWithoutNumbersIsSavedAndOKWithNoLanguageChosenCloses()
+        Dim main As frmMyCigars = StartMain()
+        Dim countries As frmCountry = Open(main.mnuCountry, Function() Forms().frmCountry)
+        countries.TabControl1.SelectedTab = countries.TabPage2
+        countries.cmdNew.PerformClick()
+        countries.Text1.Text = "Cuba"
+        countries.Text2.Text = "CUP"
+        countries.Text5.Text = "CU"
+        countries.Text6.Text = "Spanish"
+        countries.cmdNew.PerformClick()
+        countries.Text1.Text = "Norway"
+        countries.Text2.Text = "NOK"
+        countries.Text3.Text = "1.5"
+        countries.Text4.Text = "none"
+        countries.TabControl1.SelectedTab = countries.TabPage1
+        countries.cmdOK.PerformClick()
+        Assert.True(countries.IsDisposed)
+        Assert.Equal({"Cuba|CUP|0.0|0|CU|Spanish", "Norway|NOK|1.5|0||"}, Db("SELECT Country || '|' || Currency || '|' || ExchangeRate || '|' || CountryPrefix || '|' || CountryFix || '|' || CountryLanguage FROM Country ORDER BY Country"))
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CancelledPictureChoiceStoresNothingAndCopyWithNoPictureDoesNothing()
+        Dim main As frmMyCigars = StartMain()
+        Db("INSERT INTO Country (Country) VALUES ('Cuba'), ('Norway')")
+        Dim flag As String = Path.Combine(Path.GetTempPath(), "MyCigarsFlag.png")
+        File.WriteAllBytes(flag, SmallPicture())
+        Dim countries As frmCountry = Open(main.mnuCountry, Function() Forms().frmCountry)
+        countries.TabControl1.SelectedTab = countries.TabPage2
+        countries.List2.SelectedIndex = 0
+        countries.cmdCopyPic.PerformClick()
+        AnswerNextFileDialog(countries.Cmd1, flag)
+        countries.cmdNewPic.PerformClick()
+        countries.List2.SelectedIndex = 1
+        AnswerNextFileDialog(countries.Cmd1, Nothing)
+        countries.cmdNewPic.PerformClick()
+        Assert.Null(countries.Picture1.Image)
+        Assert.Equal({"Cuba|1", "Norway|0"}, Db("SELECT Country || '|' || (CountryFlag IS NOT NULL) FROM Country ORDER BY Country"))
+        countries.Close()
+        File.Delete(flag)
+        main.Close()
+    End Sub
+
+    ''' <summary>Answers the next file dialog as a user does: types the file name and clicks its open
+    ''' button, or with no file name clicks Cancel.</summary>
+    Private Shared Sub AnswerNextFileDialog(ByVal dialog As FileDialog, ByVal fileName As String)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim f As Form = GetType(CommonDialog).GetField("form", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dialog)
+                               If f Is Nothing OrElse Not f.Visible Then Exit Sub
+                               t.Stop()
+                               If fileName IsNot Nothing Then CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dialog), ComboBox).Text = fileName
+                               CType(GetType(FileDialog).GetField(If(fileName Is Nothing, "cancelButton", "openSaveButton"), BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dialog), Button).PerformClick()
+                           End Sub
+        t.Start()
+    End Sub
+
+    <Fact>
     Public Sub ChosenLanguageWithTextsIsStoredAndTheMainWindowReReadsItsTexts()
         Dim main As frmMyCigars = StartMain()
         Db("INSERT INTO Country (Country, CountryLanguage) VALUES ('Norway', 'Norsk')")
