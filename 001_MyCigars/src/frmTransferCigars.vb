@@ -8,7 +8,7 @@ Public Class frmTransferCigars
     Dim strSql As String
     ''' <summary>
     ''' Set only after captions and colours load without error. Activated checks it before loading
-    ''' the lists.
+    ''' the lists and clears it once they are loaded.
     ''' </summary>
     Dim boolFirst As Boolean
 
@@ -198,7 +198,7 @@ Public Class frmTransferCigars
         Me.lstDrinks0.Items.Clear()
         strSql = "SELECT * FROM Cigars ORDER BY CigarName"
         dsCigarFrom = New DataSet
-        da = New OleDbDataAdapter(strSql, ConCigars)
+        da = New OleDbDataAdapter(strSql, FromCon)
         da.Fill(dsCigarFrom, "CigarFrom")
         Dim intCount As Integer
         If dsCigarFrom.Tables("CigarFrom").Rows.Count > 0 Then
@@ -220,7 +220,7 @@ Public Class frmTransferCigars
         Me.lstDrinks1.Items.Clear()
         strSql = "SELECT * FROM Cigars ORDER BY CigarName"
         dsCigarTo = New DataSet
-        da = New OleDbDataAdapter(strSql, ConCigars)
+        da = New OleDbDataAdapter(strSql, ToCon)
         da.Fill(dsCigarTo, "CigarTo")
         Dim intCount As Integer
         If dsCigarTo.Tables("CigarTo").Rows.Count > 0 Then
@@ -318,7 +318,7 @@ Public Class frmTransferCigars
             strSql = strSql & Chr(34) & CLng(Me.lstDrinks0.SelectedItem) & Chr(34)
             dsCigarFrom = New DataSet
 
-            Dim da = New OleDbDataAdapter(strSql, ConCigars)
+            Dim da = New OleDbDataAdapter(strSql, FromCon)
             da.Fill(dsCigarFrom, "CigarFrom")
 
             txtTransfer.Text = dsCigarFrom.Tables("CigarFrom").Rows.Count
@@ -337,7 +337,7 @@ Public Class frmTransferCigars
             strSql = strSql & " ?"
             dsCigarFrom = New DataSet
 
-            Dim da = New OleDbDataAdapter(strSql, ConCigars)
+            Dim da = New OleDbDataAdapter(strSql, FromCon)
             da.SelectCommand.Parameters.AddWithValue("@CigarCountry", Trim(cboCountry0.Text))
             da.Fill(dsCigarFrom, "CigarFrom")
 
@@ -354,7 +354,7 @@ Public Class frmTransferCigars
             strSql = strSql & " ?"
             dsCigarFrom = New DataSet
 
-            Dim da = New OleDbDataAdapter(strSql, ConCigars)
+            Dim da = New OleDbDataAdapter(strSql, FromCon)
             da.SelectCommand.Parameters.AddWithValue("@CigarLanguage", Trim(Me.cboLanguage0.Text))
             da.Fill(dsCigarFrom, "CigarFrom")
 
@@ -373,7 +373,7 @@ Public Class frmTransferCigars
 
             dsCigarFrom = New DataSet
 
-            Dim da = New OleDbDataAdapter(strSql, ConCigars)
+            Dim da = New OleDbDataAdapter(strSql, FromCon)
             da.Fill(dsCigarFrom, "CigarFrom")
 
             txtTransfer.Text = dsCigarFrom.Tables("CigarFrom").Rows.Count
@@ -389,7 +389,7 @@ Public Class frmTransferCigars
             strSql = strSql & Chr(34) & CLng(lstGroup0.SelectedItem) & Chr(34)
             dsCigarFrom = New DataSet
 
-            Dim da = New OleDbDataAdapter(strSql, ConCigars)
+            Dim da = New OleDbDataAdapter(strSql, FromCon)
             da.Fill(dsCigarFrom, "CigarFrom")
 
             txtTransfer.Text = dsCigarFrom.Tables("CigarFrom").Rows.Count
@@ -425,6 +425,18 @@ Public Class frmTransferCigars
             WriteTransferCigars(intCount)
         Next
     End Sub
+    ''' <summary>
+    ''' Same pattern as WriteCountry, using the brand selection.
+    ''' </summary>
+    Private Sub WriteBrand()
+        Dim intCount As Integer
+
+        SelectBrand()
+        For intCount = 0 To dsCigarFrom.Tables("CigarFrom").Rows.Count - 1
+            Me.ProgressBar1.Value = Me.ProgressBar1.Value + 1
+            WriteTransferCigars(intCount)
+        Next
+    End Sub
     Private Sub WriteDatabaseType(ByVal sType As String)
         On Error Resume Next
 
@@ -455,7 +467,7 @@ Public Class frmTransferCigars
             ' The full Cigars table is filled so that NewRow has every column and the command
             ' builder has a select command to work from.
             strSql = "SELECT * FROM Cigars"
-            Dim da = New OleDbDataAdapter(strSql, ConCigars)
+            Dim da = New OleDbDataAdapter(strSql, ToCon)
             Dim ds = New DataSet
             da.Fill(ds, "CigarTo")
             Dim dr As DataRow
@@ -464,7 +476,7 @@ Public Class frmTransferCigars
             Dim dz As DataRow
             Dim myConnectionBuilder As OleDb.OleDbCommandBuilder
 
-            dz = dsCigarTo.Tables("CigarTo").Rows(0)
+            If dsCigarTo IsNot Nothing AndAlso dsCigarTo.Tables("CigarTo").Rows.Count > 0 Then dz = dsCigarTo.Tables("CigarTo").Rows(0)
 
             ' ToString turns a DBNull value into an empty string, so text columns never receive
             ' DBNull.
@@ -511,11 +523,12 @@ Public Class frmTransferCigars
                 Dim ms As New IO.MemoryStream(b)
                 Dim img As Image = System.Drawing.Image.FromStream(ms)
                 ImageFrom.Image = img
-                Dim bm As New Bitmap(ms)
+                Dim bm As New Bitmap(img)
 
                 ms.Close()
 
                 Me.ImageFrom.Image = bm
+                img.Dispose()
                 ImageFrom.Refresh()
                 StretchSourcePictureFromPicture(bm, ImageFrom)
                 ' The stored bytes are what Save writes for the image now in ImageFrom, not the
@@ -667,6 +680,7 @@ Public Class frmTransferCigars
         Try
             strSql = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
             "Data Source=" & cboDatabase0.Text & ";" & "Jet OLEDB:Database Password=YOUR_DATABASE_PASSWORD;"
+            If FromCon IsNot Nothing Then FromCon.Close()
             FromCon = New OleDbConnection(strSql)
             FromCon.Open()
 
@@ -685,6 +699,7 @@ Public Class frmTransferCigars
         Try
             strSql = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
             "Data Source=" & cboDatabase1.Text & ";" & "Jet OLEDB:Database Password=YOUR_DATABASE_PASSWORD;"
+            If ToCon IsNot Nothing Then ToCon.Close()
             ToCon = New OleDbConnection(strSql)
             ToCon.Open()
             LoadCigarTo()
@@ -750,8 +765,9 @@ Public Class frmTransferCigars
     End Sub
 
     ''' <summary>
-    ''' Activated can fire many times. The lists load only after Load has set boolFirst, so a form
-    ''' whose Load failed and is closing loads nothing.
+    ''' Activated can fire many times. The lists load only on the first activation after Load has set
+    ''' boolFirst, so later ones keep the selections, and a form whose Load failed and is closing loads
+    ''' nothing.
     ''' </summary>
     Private Sub frmTransferRecipe_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         On Error Resume Next
@@ -763,6 +779,7 @@ Public Class frmTransferCigars
         LoadCountry()
 
         LoadBrand()
+        boolFirst = False
         Me.lblDone.Visible = False
         Exit Sub
 
@@ -785,6 +802,11 @@ Public Class frmTransferCigars
 
         End Try
 
+    End Sub
+
+    Private Sub frmTransferCigars_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If FromCon IsNot Nothing Then FromCon.Close()
+        If ToCon IsNot Nothing Then ToCon.Close()
     End Sub
 
     Private Sub cboGroup0_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboGroup0.SelectedIndexChanged
@@ -819,11 +841,25 @@ Public Class frmTransferCigars
         Me.lblDone.Visible = True
     End Sub
 
-    ''' <summary>
-    ''' This click runs the brand selection. It aligns the hidden list, arms this button and shows
-    ''' the count of matching cigars, but writes nothing.
-    ''' </summary>
     Private Sub btnStart6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart6.Click
+        Me.lblDone.Visible = False
+
+        If Len(cboDatabase0.Text) = 0 Then
+            cboDatabase0.Focus()
+            Exit Sub
+        End If
+        Me.ProgressBar1.Value = 0
+        Me.ProgressBar1.Visible = True
+        WriteBrand()
+        Me.ProgressBar1.Visible = False
+        Me.lblDone.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' Selecting a brand aligns the hidden list, arms the brand start button and shows the count of
+    ''' matching cigars.
+    ''' </summary>
+    Private Sub cboBrand0_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboBrand0.SelectedIndexChanged
         Me.lblDone.Visible = False
         If Len(cboBrand0.Text) = 0 Then Exit Sub
 
@@ -846,7 +882,7 @@ Public Class frmTransferCigars
             strSql = strSql & Chr(34) & CLng(lstBrand0.SelectedItem) & Chr(34)
             dsCigarFrom = New DataSet
 
-            Dim da = New OleDbDataAdapter(strSql, ConCigars)
+            Dim da = New OleDbDataAdapter(strSql, FromCon)
             da.Fill(dsCigarFrom, "CigarFrom")
 
             txtTransfer.Text = CStr(dsCigarFrom.Tables("CigarFrom").Rows.Count)

@@ -263,6 +263,47 @@ Public Class ReferenceScreensTests
         main.Close()
     End Sub
 
+    <Fact>
+    Public Sub TransferByBrandWritesEachCigarOfTheBrand()
+        Dim main As frmMyCigars = StartMain()
+        Db("INSERT INTO CigarBrand (CigarBrand) VALUES ('Cohiba'), ('Padron')")
+        Db("INSERT INTO Cigars (CigarName, CigarBrandID) VALUES ('Alpha', 1), ('Bravo', 2), ('Charlie', 1)")
+        Dim folder As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = m_Path
+        Dim transfer As frmTransferCigars = Open(main.mnuTransferCigars, Function() Forms().frmTransferCigars)
+        transfer.cboDatabase0.SelectedIndex = 0
+        transfer.cboDatabase1.SelectedIndex = 0
+        transfer.cboBrand0.SelectedItem = "Cohiba"
+        Assert.Equal("2", transfer.txtTransfer.Text)
+        transfer.btnStart6.PerformClick()
+        Assert.Equal({"Alpha", "Charlie"}, Db("SELECT CigarName FROM Cigars WHERE CigarCounter > 3 ORDER BY CigarName"))
+        transfer.Close()
+        Environment.CurrentDirectory = folder
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TransferWritesIntoAToDatabaseThatHadNoCigarsWhenChosen()
+        Dim main As frmMyCigars = StartMain()
+        Db("INSERT INTO Country (Country, CountryLanguage) VALUES ('Cuba', 'Spanish')")
+        Dim folder As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = m_Path
+        Dim transfer As frmTransferCigars = Open(main.mnuTransferCigars, Function() Forms().frmTransferCigars)
+        transfer.cboDatabase1.SelectedIndex = 0
+        Db("INSERT INTO Cigars (CigarName, CigarLanguage, CigarCountry) VALUES ('Alpha', 'Spanish', 'Cuba')")
+        transfer.cboDatabase0.SelectedIndex = 0
+        transfer.cboLanguage0.SelectedItem = "Spanish"
+        AnswerNextMessage(DialogResult.OK)
+        transfer.btnStart1.PerformClick()
+        ' A failed write shows its error; when none did, this message takes the answer.
+        If LastMessage Is Nothing Then MsgBox("No write failed.")
+        Assert.Equal("No write failed.", LastMessage)
+        Assert.Equal({"Alpha", "Alpha"}, Db("SELECT CigarName FROM Cigars"))
+        transfer.Close()
+        Environment.CurrentDirectory = folder
+        main.Close()
+    End Sub
+
     ''' <summary>The bytes of a small PNG picture.</summary>
     Private Function SmallPicture() As Byte()
         Using b As New Drawing.Bitmap(6, 4), stream As New MemoryStream()
