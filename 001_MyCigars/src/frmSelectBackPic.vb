@@ -6,6 +6,8 @@ Public Class frmSelectBackPic
 
         ' The number in txtField picks the target: 1 is the main toolstrip, 2 the buttons and 3
         ' the status bar. Text that is not a number makes CInt throw.
+        ' With no picture shown there is nothing to use, and the dialog stays open.
+        If Picture1.Image Is Nothing Then Exit Sub
         Select Case CInt(txtField.Text)
             Case 1
 
@@ -146,10 +148,13 @@ Public Class frmSelectBackPic
             Dim data As Byte() = CType(.Item("ButtonPicture"), Byte())
             If data Is Nothing Then Me.Picture1.Image = Nothing : Exit Sub
             Dim ms As New System.IO.MemoryStream(data)
+            ' The previous preview is let go before the new picture replaces it.
+            If Me.Picture1.Image IsNot Nothing Then Me.Picture1.Image.Dispose()
             Me.Picture1.Image = System.Drawing.Image.FromStream(ms)
-            ' The bitmap is built while the stream is still open, and it then replaces the image
-            ' taken from the same stream.
-            Dim MyBitmap As New Bitmap(ms)
+            ' The bitmap is a copy of the decoded image, built while the stream is still open, so
+            ' it no longer needs the stream; it then replaces the image taken from the stream.
+            Dim MyBitmap As New Bitmap(Me.Picture1.Image)
+            Me.Picture1.Image.Dispose()
             ms.Close()
             Me.Picture1.Image = MyBitmap
             Picture1.Refresh()

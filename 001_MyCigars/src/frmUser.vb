@@ -70,8 +70,9 @@ Partial Public Class frmUser
 			End With
 
 		Catch ex As Exception
-			' Errors go only to debug output, so the user sees nothing when an import fails.
+			' The user is told when an import fails; the details go to debug output.
 			Debug.Print(Err.Number & vbCrLf & ex.Message & vbCrLf & ex.StackTrace & " - " & "frmUser: cmdImportPic")
+			MsgBox(ex.Message, MsgBoxStyle.Information, "")
 		End Try
 
 	End Sub
@@ -94,8 +95,9 @@ Partial Public Class frmUser
 	End Sub
 
 	Private Sub cmdCopyBackPic_Click(sender As System.Object, e As System.EventArgs) Handles cmdCopyBackPic.Click
+		' SetImage throws if Picture3 has no image, so with none shown nothing is copied.
+		If Me.Picture3.Image Is Nothing Then Exit Sub
 		My.Computer.Clipboard.Clear()
-		' SetImage throws if Picture3 has no image.
 		My.Computer.Clipboard.SetImage(Me.Picture3.Image)
 	End Sub
 
@@ -143,6 +145,7 @@ Partial Public Class frmUser
 
 		Catch ex As Exception
 			Debug.Print(Err.Number & vbCrLf & ex.Message & vbCrLf & ex.StackTrace & " - " & "frmUser: cmdPasteBackPic_Click")
+			MsgBox(ex.Message, MsgBoxStyle.Information, "")
 		End Try
 	End Sub
 
@@ -286,7 +289,8 @@ Partial Public Class frmUser
 				Dim image11 As Image = Image.FromStream(streamimage1)
 				Picture3.Image = image11
 
-				Dim bm As New Bitmap(streamimage1)
+				' A copy of the decoded image, which no longer needs the stream once it is closed.
+				Dim bm As New Bitmap(image11)
 				streamimage1.Close()
 
 				Picture3.Image = bm

@@ -230,5 +230,55 @@ Public Class UserSettingsTests
         Return fileName
     End Function
 
+    <Fact>
+    Public Sub CopyWithNoPictureShownLeavesTheScreenWorking()
+        Dim main As frmMyCigars = StartMain()
+        Dim user As frmUser = OpenUser(main)
+        user.Tab1.SelectedTab = user.TabPage5
+        user.cmdCopyBackPic.PerformClick()
+        Dim red As String = PictureFile("red.png", Color.Red)
+        Import(user, red)
+        Assert.Equal({red}, user.List3.Items.Cast(Of String)())
+        user.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ImportOfAFileThatIsNoPictureTellsTheUser()
+        Dim main As frmMyCigars = StartMain()
+        Dim user As frmUser = OpenUser(main)
+        user.Tab1.SelectedTab = user.TabPage5
+        Dim notes As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "notes.txt")
+        File.WriteAllText(notes, "no picture")
+        AnswerNextMessage(DialogResult.OK)
+        Import(user, notes)
+        Assert.NotNull(LastMessage)
+        Assert.Empty(user.List3.Items)
+        Assert.Empty(Db("SELECT PictureName FROM ButtonPictures"))
+        user.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UsePictureWithNoneChosenStoresNothingAndOneCanStillBeChosen()
+        Dim main As frmMyCigars = StartMain()
+        Db("INSERT INTO ButtonPictures (PictureName, ButtonPicture) VALUES ('Sky', ?)", PictureBytes(Color.Blue))
+        Dim user As frmUser = OpenUser(main)
+        user.Tab1.SelectedTab = user.TabPage4
+        user.cmdLoadToolStrip1BackPic.PerformClick()
+        Application.DoEvents()
+        Dim chooser As frmSelectBackPic = MyCigars.My.MyProject.Forms.frmSelectBackPic
+        Dim stored As String = Db("SELECT IFNULL(ToolStrip1PictureName, '') || '|' || IFNULL(ToolStrip1PictureID, '') FROM FormSetUp")(0)
+        Dim shownID As String = user.txtToolStrip1BackPicID.Text
+        chooser.cmdUsePicture.PerformClick()
+        Assert.Equal(stored, Db("SELECT IFNULL(ToolStrip1PictureName, '') || '|' || IFNULL(ToolStrip1PictureID, '') FROM FormSetUp")(0))
+        Assert.Equal(shownID, user.txtToolStrip1BackPicID.Text)
+        chooser.List1.SelectedIndex = 0
+        chooser.cmdUsePicture.PerformClick()
+        Assert.Equal("Sky|1", Db("SELECT ToolStrip1PictureName || '|' || ToolStrip1PictureID FROM FormSetUp")(0))
+        Assert.True(CType(user.ToolStrip1.BackgroundImage, Bitmap).GetPixel(5, 5).B > 200)
+        user.Close()
+        main.Close()
+    End Sub
 
 End Class
