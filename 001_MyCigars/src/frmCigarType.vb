@@ -84,10 +84,13 @@ Public Class frmCigarType
 
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+        ' The type is taken before asking: closing the question activates the form again, which
+        ' reloads the list and selects the first type.
+        Dim lngRecordNo As Long = CLng(List1_1.SelectedItem)
         Dim ret As Integer = MessageBox.Show("Do you really want to delete this Cigar Type ?", Text, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
         ' 6 is DialogResult.Yes. The list is reloaded even on No or Cancel.
         If ret = 6 Then
-            strSql = "DELETE * from CigarType WHERE CLng(RecordNo) = '" & CLng(List1_1.SelectedItem) & "'"
+            strSql = "DELETE * from CigarType WHERE CLng(RecordNo) = '" & lngRecordNo & "'"
             Dim cmm As New OleDbCommand(strSql, ConCigars)
             cmm.ExecuteNonQuery()
         End If

@@ -131,9 +131,10 @@ Partial Public Class frmInternetLinks
             ' uses that name.
             da.Fill(dsMyRec, "MyRecord")
         Catch ex As Exception
-            ' Errors only go to debug output. Callers read Rows(0) directly, so MyRecord must hold at
-            ' least one row.
+            ' The error is shown and dsMyRec holds no MyRecord table. Callers read Rows(0) directly,
+            ' so MyRecord must hold at least one row.
             Debug.Print(Err.Number & vbNewLine & ex.Message & vbNewLine & ex.StackTrace & " - frmMyCigars: LoadMyRece")
+            MsgBox(ex.Message, MsgBoxStyle.Information, "")
         End Try
 
     End Sub
@@ -149,6 +150,8 @@ Partial Public Class frmInternetLinks
         ' This must run before the MyRec values are read below and before SiteConnect reads
         ' ShowWebInOwnBrowser.
         LoadMyRec()
+        ' Without MyRecord the setup waits for the next activation.
+        If dsMyRec.Tables("MyRecord") Is Nothing Then Exit Sub
 
         '*******************************************
         '***** Read the Text of the Form       *****

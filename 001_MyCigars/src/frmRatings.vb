@@ -27,11 +27,10 @@ Public Class frmRatings
     myCommand.Fill(MyDataSet, "CigarRatings")
 
     '*** Fill ListBox:
+    ' The lists are cleared even when the table is empty, so a deleted last rating goes too.
+    List1.Items.Clear()
+    List1_1.Items.Clear()
     If MyDataSet.Tables("CigarRatings").Rows.Count > 0 Then
-      ' The lists are only cleared when the table has rows, so an empty table leaves the previous
-      ' entries in place.
-      List1.Items.Clear()
-      List1_1.Items.Clear()
       Dim i As Integer
       For i = 0 To MyDataSet.Tables("CigarRatings").Rows.Count - 1
         List1.Items.Add(MyDataSet.Tables("CigarRatings").Rows(i).Item("RatingNo"))
@@ -226,6 +225,7 @@ Public Class frmRatings
 
     '*** Update Ratings if necessary:
     UpdateRatings()
+    If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Exclamation, Me.Text)
 
     TextBox1.Text = ""
     TextBox2.Text = ""
@@ -297,7 +297,7 @@ Public Class frmRatings
 
     LoadList1()
     ' Setting the index fires SelectedIndexChanged, which fills the text boxes for that rating.
-    List1.SelectedIndex = 0
+    If List1.Items.Count > 0 Then List1.SelectedIndex = 0
   End Sub
 
 

@@ -115,7 +115,7 @@ Public Class frmScreenText
 			Label3.Text = .Item("Label3").ToString & ""
 		End With
 
-		dsLanguage.Dispose() : dsLanguage = Nothing
+		' dsLanguage is kept: Activated shows its Msg1 when the table list cannot be read.
 		myAdapterData.Dispose() : myAdapterData = Nothing
 
 	End Sub
@@ -184,6 +184,7 @@ Public Class frmScreenText
 
 		Catch ex As Exception
 			Debug.Print(ex.Message & vbNewLine & ex.StackTrace & " - btnUpdateRecordset_Click")
+			MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
 		End Try
 	End Sub
 End Class

@@ -80,6 +80,51 @@ Public Class ReferenceScreensTests
     End Sub
 
     <Fact>
+    Public Sub ChosenEntryIsDeletedAndNewWorksAfterTheLastIsGone()
+        Dim main As frmMyCigars = StartMain()
+        Dim screens = {Tuple.Create(main.mnuCigarBrand, CType(Function() Forms().frmCigarBrand, Func(Of Form)), "CigarBrand"),
+                       Tuple.Create(main.mnuCigarType, CType(Function() Forms().frmCigarType, Func(Of Form)), "CigarType"),
+                       Tuple.Create(main.mnuCigarGroup, CType(Function() Forms().frmCigarGroup, Func(Of Form)), "CigarGroup"),
+                       Tuple.Create(main.mnuRatings, CType(Function() Forms().frmRatings, Func(Of Form)), "CigarRatings")}
+        For Each s In screens
+            Dim column As String = If(s.Item3 = "CigarRatings", "RatingNo", s.Item3)
+            Dim f As Form = Open(s.Item1, s.Item2)
+            Ctl(f, "btnNew").PerformClick()
+            Ctl(f, "TextBox1").Text = "Robusto"
+            Ctl(f, "btnNew").PerformClick()
+            Ctl(f, "TextBox1").Text = "Corona"
+            f.Close()
+            f = Open(s.Item1, s.Item2)
+            Dim list As ListBox = Ctl(f, "List1")
+            list.SelectedIndex = 1
+            ' The question box closes and the form comes to the front again, as with a window manager.
+            AnswerYesAndActivate(f)
+            Ctl(f, "btnDelete").PerformClick()
+            Assert.Equal({"Corona"}, Db("SELECT " & column & " FROM " & s.Item3))
+            AnswerNextMessage(DialogResult.Yes)
+            Ctl(f, "btnDelete").PerformClick()
+            Ctl(f, "btnNew").PerformClick()
+            Assert.Equal({"???"}, list.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray())
+            Assert.Equal({"???"}, Db("SELECT " & column & " FROM " & s.Item3))
+            f.Close()
+        Next
+        main.Close()
+    End Sub
+
+    ''' <summary>Answers the next message box with Yes; as it closes, the form behind it is activated.</summary>
+    Private Shared Sub AnswerYesAndActivate(ByVal f As Form)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               If Application.OpenForms.Cast(Of Form).Any(Function(m) m.GetType().Name.Contains("MessageBox")) Then
+                                   t.Stop()
+                                   Activate(f)
+                                   AnswerNextMessage(DialogResult.Yes)
+                               End If
+                           End Sub
+        t.Start()
+    End Sub
+
+    <Fact>
     Public Sub CountriesNamedAndRenamedStayAfterARestartAndOfferTheirLanguages()
         Dim main As frmMyCigars = StartMain()
         Dim countries As frmCountry = Open(main.mnuCountry, Function() Forms().frmCountry)
@@ -172,6 +217,17 @@ Public Class ReferenceScreensTests
         texts.Close()
         Assert.Equal("Karakterer", CType(Open(main.mnuRatings, Function() Forms().frmRatings), Form).Text)
         Forms().frmRatings.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ScreenTextSavedWithoutAChosenTableTellsTheUser()
+        Dim main As frmMyCigars = StartMain()
+        Dim texts As frmScreenText = Open(main.mnuScreenText, Function() Forms().frmScreenText)
+        AnswerNextMessage(DialogResult.OK)
+        texts.btnUpdateRecordset.PerformClick()
+        Assert.NotNull(LastMessage)
+        texts.Close()
         main.Close()
     End Sub
 
