@@ -115,7 +115,7 @@ Public Class frmScreenText
 			Label3.Text = .Item("Label3").ToString & ""
 		End With
 
-		' dsLanguage is kept: Activated shows its Msg1 when the table list cannot be read.
+		dsLanguage.Dispose() : dsLanguage = Nothing
 		myAdapterData.Dispose() : myAdapterData = Nothing
 
 	End Sub
