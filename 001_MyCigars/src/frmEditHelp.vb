@@ -12,6 +12,11 @@ Public Class frmEditHelp
     Dim dsLanguage1 As DataSet
     Dim dsLanguage2 As DataSet
     Dim dsLanguage3 As DataSet
+    ''' <summary>
+    ''' The table whose help the editors show. Activated fires every time the form regains focus, so
+    ''' this limits loading to the first activation for each table a caller names in lblHelp.
+    ''' </summary>
+    Dim strLoaded As String
 
     Private Sub ShowColors()
         Dim strSql As String = "SELECT * FROM FormSetUp"
@@ -109,11 +114,13 @@ Public Class frmEditHelp
     End Sub
 
     ''' <summary>
-    ''' This runs on every activation, not just once, so returning from another window reloads the
-    ''' lists, fonts, text and colours. Errors are skipped line by line.
+    ''' This loads the lists, fonts, text and colours on the first activation for the table named in
+    ''' lblHelp, so returning from another window keeps the edits. Errors are skipped line by line.
     ''' </summary>
     Private Sub frmEditHelp_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         On Error Resume Next
+        If strLoaded = lblHelp.Text Then Exit Sub
+        strLoaded = lblHelp.Text
         ReadText()
         LoadcmbLanguage()
         cmbFonts0.ReloadFonts()
@@ -128,45 +135,48 @@ Public Class frmEditHelp
     ''' first matching row is updated.
     ''' </summary>
     Private Sub frmEditHelp_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        On Error Resume Next
-        If Len(Text1_0.Text) <> 0 Then
-            strSql = "SELECT * FROM " & lblHelp.Text & " WHERE CStr(MyLanguage) ="
-            strSql = strSql & "'English'"
+        Try
+            If Len(Text1_0.Text) <> 0 Then
+                strSql = "SELECT * FROM " & lblHelp.Text & " WHERE CStr(MyLanguage) ="
+                strSql = strSql & "'English'"
 
-            dsLanguage1 = New DataSet
-            Dim daSelection0 As OleDbDataAdapter = New OleDbDataAdapter(strSql, ConCigars)
-            daSelection0.Fill(dsLanguage1, "Language1")
-            If dsLanguage1.Tables("Language1").Rows.Count > 0 Then
-                With dsLanguage1.Tables("Language1").Rows(0)
-                    .Item("MyHelp") = Text1_0.Rtf
-                    Dim cb As OleDbCommandBuilder
-                    ' The builder looks unused, but creating it attaches generated UPDATE commands
-                    ' to the adapter. Update needs them, and they need a primary key in the
-                    ' selected columns.
-                    cb = New OleDbCommandBuilder(daSelection0)
-                    daSelection0.Update(dsLanguage1, "Language1")
-                End With
+                dsLanguage1 = New DataSet
+                Dim daSelection0 As OleDbDataAdapter = New OleDbDataAdapter(strSql, ConCigars)
+                daSelection0.Fill(dsLanguage1, "Language1")
+                If dsLanguage1.Tables("Language1").Rows.Count > 0 Then
+                    With dsLanguage1.Tables("Language1").Rows(0)
+                        .Item("MyHelp") = Text1_0.Rtf
+                        Dim cb As OleDbCommandBuilder
+                        ' The builder looks unused, but creating it attaches generated UPDATE commands
+                        ' to the adapter. Update needs them, and they need a primary key in the
+                        ' selected columns.
+                        cb = New OleDbCommandBuilder(daSelection0)
+                        daSelection0.Update(dsLanguage1, "Language1")
+                    End With
+                End If
             End If
-        End If
 
-        ' In English both boxes hold the English row, so the right one is saved only when edited.
-        If Len(Text1_1.Text) <> 0 And Text1_1.Modified Then
-            strSql = "SELECT * FROM " + lblHelp.Text & " WHERE CStr(MyLanguage) ="
-            strSql = strSql & "?"
+            ' In English both boxes hold the English row, so the right one is saved only when edited.
+            If Len(Text1_1.Text) <> 0 And Text1_1.Modified Then
+                strSql = "SELECT * FROM " + lblHelp.Text & " WHERE CStr(MyLanguage) ="
+                strSql = strSql & "?"
 
-            dsLanguage2 = New DataSet
-            Dim daSelection As OleDbDataAdapter = New OleDbDataAdapter(strSql, ConCigars)
-            daSelection.SelectCommand.Parameters.AddWithValue("@MyLanguage", If(m_FileExt, ""))
-            daSelection.Fill(dsLanguage2, "Language2")
-            If dsLanguage2.Tables("Language2").Rows.Count > 0 Then
-                With dsLanguage2.Tables("Language2").Rows(0)
-                    .Item("MyHelp") = Text1_1.Rtf
-                    Dim cb As OleDbCommandBuilder
-                    cb = New OleDbCommandBuilder(daSelection)
-                    daSelection.Update(dsLanguage2, "Language2")
-                End With
+                dsLanguage2 = New DataSet
+                Dim daSelection As OleDbDataAdapter = New OleDbDataAdapter(strSql, ConCigars)
+                daSelection.SelectCommand.Parameters.AddWithValue("@MyLanguage", If(m_FileExt, ""))
+                daSelection.Fill(dsLanguage2, "Language2")
+                If dsLanguage2.Tables("Language2").Rows.Count > 0 Then
+                    With dsLanguage2.Tables("Language2").Rows(0)
+                        .Item("MyHelp") = Text1_1.Rtf
+                        Dim cb As OleDbCommandBuilder
+                        cb = New OleDbCommandBuilder(daSelection)
+                        daSelection.Update(dsLanguage2, "Language2")
+                    End With
+                End If
             End If
-        End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "")
+        End Try
     End Sub
     Private Sub Text1_0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text1_0.Click
     End Sub
@@ -302,7 +312,8 @@ Public Class frmEditHelp
     End Sub
     Private Sub Text1_0_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Text1_0.MouseDown
         ' This applies the chosen face and keeps the selection's size and style. SelectionFont is
-        ' Nothing when the selection mixes fonts, and then this line throws.
+        ' Nothing when the selection mixes fonts, and then the selection keeps its fonts.
+        If Text1_0.SelectionFont Is Nothing Then Exit Sub
         Dim font As New Font(CStr(cmbFonts0.SelectedItem), Text1_0.SelectionFont.Size, Text1_0.SelectionFont.Style)
 
         Text1_0.SelectionFont = font
@@ -329,6 +340,7 @@ Public Class frmEditHelp
     End Sub
 
     Private Sub Text1_1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Text1_1.MouseDown
+        If Text1_1.SelectionFont Is Nothing Then Exit Sub
         Dim font As New Font(CStr(cmbFonts1.SelectedItem), Text1_1.SelectionFont.Size, Text1_1.SelectionFont.Style)
 
         Text1_1.SelectionFont = font

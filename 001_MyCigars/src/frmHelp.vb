@@ -3,13 +3,20 @@ Imports System.Data.OleDb
 Public Class frmHelp
     Dim strSql As String
     Dim dsLanguage As DataSet, dsLanguage2 As DataSet
+    ''' <summary>
+    ''' The table whose help the box shows. Activated fires every time the form regains focus, so
+    ''' this limits loading to the first activation for each table a caller names in Label1.
+    ''' </summary>
+    Dim strLoaded As String
     Private Sub frmHelp_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        ' Label1.Text names the table to read. Activated runs each time the form regains focus, so
-        ' the help text is reloaded each time.
+        ' Label1.Text names the table to read. The help text is read only when it names another
+        ' table than the one shown, so returning to the form keeps the edits in the box.
+        If strLoaded = Label1.Text Then Exit Sub
         strSql = "SELECT * FROM " & Label1.Text
         Dim dbComm As New OleDb.OleDbDataAdapter(strSql, ConLanguage)
         Dim dsMyLanguage As New DataSet
         dbComm.Fill(dsMyLanguage, "Language")
+        strLoaded = Label1.Text
 
         With dsMyLanguage
 
@@ -69,25 +76,28 @@ Public Class frmHelp
 
     End Sub
     Private Sub frmHelp_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        On Error Resume Next
-        ' An empty box skips the save, so stored help is never overwritten with nothing.
-        If Len(Text1.Text) = 0 Then
-        Else
-            strSql = "SELECT * FROM " & Label1.Text & " WHERE CStr(MyLanguage) = ?"
-            Dim dbMember As New OleDb.OleDbDataAdapter(strSql, ConCigars)
-            dbMember.SelectCommand.Parameters.AddWithValue("@MyLanguage", m_FileExt)
-            Dim dsMember As New DataSet
-            dbMember.Fill(dsMember, "Language1")
-            If dsMember.Tables("Language1").Rows.Count > 0 Then
-                Dim rows As DataRow = dsMember.Tables("Language1").Rows(0)
-                rows("MyHelp") = Text1.Rtf
-                ' The builder generates the UPDATE command used by Update below. Only the first
-                ' matching row is saved.
-                Dim CB As New OleDbCommandBuilder(dbMember)
-                dbMember.Update(dsMember, "Language1")
-                rows = Nothing
+        Try
+            ' An empty box skips the save, so stored help is never overwritten with nothing.
+            If Len(Text1.Text) = 0 Then
+            Else
+                strSql = "SELECT * FROM " & Label1.Text & " WHERE CStr(MyLanguage) = ?"
+                Dim dbMember As New OleDb.OleDbDataAdapter(strSql, ConCigars)
+                dbMember.SelectCommand.Parameters.AddWithValue("@MyLanguage", m_FileExt)
+                Dim dsMember As New DataSet
+                dbMember.Fill(dsMember, "Language1")
+                If dsMember.Tables("Language1").Rows.Count > 0 Then
+                    Dim rows As DataRow = dsMember.Tables("Language1").Rows(0)
+                    rows("MyHelp") = Text1.Rtf
+                    ' The builder generates the UPDATE command used by Update below. Only the first
+                    ' matching row is saved.
+                    Dim CB As New OleDbCommandBuilder(dbMember)
+                    dbMember.Update(dsMember, "Language1")
+                    rows = Nothing
+                End If
             End If
-        End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "")
+        End Try
     End Sub
 
     Private Sub frmHelp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

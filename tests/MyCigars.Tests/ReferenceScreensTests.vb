@@ -229,6 +229,74 @@ Public Class ReferenceScreensTests
         main.Close()
     End Sub
 
+    ''' <summary>A help table without a key column, which the command builder cannot write back to.</summary>
+    Private Shared Sub DropHelpKey(ByVal table As String)
+        Db("CREATE TABLE Keyless AS SELECT * FROM " & table)
+        Db("DROP TABLE " & table)
+        Db("ALTER TABLE Keyless RENAME TO " & table)
+    End Sub
+
+    <Fact>
+    Public Sub HelpKeepsAnEditWhenActivatedAgainAndShowsAFailedSave()
+        Dim main As frmMyCigars = StartMain()
+        Dim types As frmCigarType = Open(main.mnuCigarType, Function() Forms().frmCigarType)
+        types.btnHelp.PerformClick()
+        Activate(Forms().frmHelp)
+        Forms().frmHelp.Text1.Text = "Short and thick cigars."
+        Activate(Forms().frmHelp)
+        Assert.Equal("Short and thick cigars.", Forms().frmHelp.Text1.Text)
+        ' Another screen's help button names its own table while the help is open.
+        Dim groups As frmCigarGroup = Open(main.mnuCigarGroup, Function() Forms().frmCigarGroup)
+        groups.btnHelp.PerformClick()
+        Activate(Forms().frmHelp)
+        Assert.Equal("Help for Cigar Groups.", Forms().frmHelp.Text1.Text.Trim())
+        Forms().frmHelp.Close()
+        groups.Close()
+        DropHelpKey("frmCigarType")
+        types.btnHelp.PerformClick()
+        Activate(Forms().frmHelp)
+        Forms().frmHelp.Text1.Text = "Long and thin cigars."
+        AnswerNextMessage(DialogResult.OK)
+        Forms().frmHelp.Close()
+        Assert.NotNull(LastMessage)
+        types.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub HelpEditorKeepsEditsWhenActivatedAgainAndShowsAFailedSave()
+        Dim main As frmMyCigars = StartMain()
+        Dim types As frmCigarType = Open(main.mnuCigarType, Function() Forms().frmCigarType)
+        types.btnHelp.PerformClick()
+        Activate(Forms().frmHelp)
+        Raise(Forms().frmHelp.Label1, "OnClick", EventArgs.Empty)
+        Activate(Forms().frmEditHelp)
+        Dim editor As frmEditHelp = Forms().frmEditHelp
+        editor.Text1_0.Text = "Plain bold"
+        editor.Text1_0.Select(6, 4)
+        editor.btnBold.PerformClick()
+        Activate(editor)
+        Assert.Equal("Plain bold", editor.Text1_0.Text)
+        ' A right click in the editor while the selection mixes plain and bold text.
+        editor.Text1_0.Select(3, 5)
+        Raise(editor.Text1_0, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+        editor.Close()
+        Assert.Contains("bold", Db("SELECT MyHelp FROM frmCigarType")(0))
+        DropHelpKey("frmCigarType")
+        types.btnHelp.PerformClick()
+        Activate(Forms().frmHelp)
+        ' Closing the help on the way to the editor saves, and fails, too.
+        AnswerNextMessage(DialogResult.OK)
+        Raise(Forms().frmHelp.Label1, "OnClick", EventArgs.Empty)
+        Activate(Forms().frmEditHelp)
+        Forms().frmEditHelp.Text1_0.Text = "Edited in English."
+        AnswerNextMessage(DialogResult.OK)
+        Forms().frmEditHelp.Close()
+        Assert.NotNull(LastMessage)
+        types.Close()
+        main.Close()
+    End Sub
+
     <Fact>
     Public Sub TransferWritesEachSelectedCigarOnceAsANewRow()
         Dim main As frmMyCigars = StartMain()
