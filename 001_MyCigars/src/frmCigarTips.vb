@@ -451,6 +451,8 @@ Public Class frmCigarTips
         Dim objNewRow As DataRow
         objNewRow = objDataSet.Tables("CigarTips").NewRow()
         objNewRow("Language") = Trim(cboLanguage0.Text)
+        ' With no tip loaded the category fields are empty; the new tip goes into the listed category.
+        If txtCatNo.Text = "" Then cboCategory1.SelectedIndex = cboCategory0.SelectedIndex
         objNewRow("CategoryNo") = CLng(txtCatNo.Text)
         objNewRow("CategoryText") = cboCategory1.Text
         objNewRow("TipsName") = "???"

@@ -73,6 +73,34 @@ Public Class TipsMailUpdateTests
     End Sub
 
     <Fact>
+    Public Sub NewTipWithNoTipOpenGoesIntoTheListedCategory()
+        Dim main As frmMyCigars = StartMain()
+        Db("INSERT INTO Country (Country, CountryLanguage) VALUES ('United Kingdom', 'English'), ('Norway', 'Norsk')")
+        Db("INSERT INTO CigarTipsCategory (Language, CategoryText) VALUES ('English', 'Cuban'), ('English', 'Dominican')")
+        Dim tips As frmCigarTips = OpenTips(main)
+        tips.cboCategory0.SelectedIndex = 1
+        tips.btnNew.PerformClick()
+        Assert.Equal(New Object() {"???"}, tips.List1.Items.Cast(Of Object).ToArray())
+        Assert.Equal("Dominican", tips.cboCategory1.Text)
+        tips.TextBox1.Text = "Draw"
+        tips.Close()
+
+        tips = OpenTips(main)
+        tips.cboCategory0.SelectedIndex = 1
+        Assert.Equal(New Object() {"Draw"}, tips.List1.Items.Cast(Of Object).ToArray())
+        tips.List1.SelectedIndex = 0
+        AnswerNextMessage(DialogResult.Yes)
+        tips.btnDelete.PerformClick()
+        Assert.Empty(tips.List1.Items)
+        tips.Tab1.SelectedTab = tips.TabPage2
+        Application.DoEvents()
+        tips.cboLanguage2.SelectedItem = "Norsk"
+        Assert.Empty(tips.List2.Items)
+        tips.Close()
+        main.Close()
+    End Sub
+
+    <Fact>
     Public Sub TipMailedFromTheTipsScreenArrivesAtTheMailServer()
         Using mail As New StandIn("MailServer/mailserver.py", 25)
             Dim main As frmMyCigars = StartMain()
