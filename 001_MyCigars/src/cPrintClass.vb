@@ -81,7 +81,7 @@ Public Class cPrintClass
 			If Value Then 'User wants the Font styel to be Bold
 				_Font = New Font(_Font, _Font.Style Or FontStyle.Bold)
 			Else 'User wants the Font style to be Regular
-				_Font = New Font(_Font, _Font.Style Xor FontStyle.Bold)
+				_Font = New Font(_Font, _Font.Style And Not FontStyle.Bold)
 			End If
 		End Set
 	End Property
@@ -93,7 +93,7 @@ Public Class cPrintClass
 			If Value Then 'User wants the Font style to be Italic
 				_Font = New Font(_Font, _Font.Style Or FontStyle.Italic)
 			Else 'User want the Font style to be Regular
-				_Font = New Font(_Font, _Font.Style Xor FontStyle.Italic)
+				_Font = New Font(_Font, _Font.Style And Not FontStyle.Italic)
 			End If
 		End Set
 	End Property
@@ -105,7 +105,7 @@ Public Class cPrintClass
 			If Value Then 'User want the Font Style to be Strikeout
 				_Font = New Font(_Font, _Font.Style Or FontStyle.Strikeout)
 			Else
-				_Font = New Font(_Font, _Font.Style Xor FontStyle.Strikeout)
+				_Font = New Font(_Font, _Font.Style And Not FontStyle.Strikeout)
 			End If
 		End Set
 	End Property
@@ -117,7 +117,7 @@ Public Class cPrintClass
 			If Value Then 'User wants the FontDeCoration value to be underline
 				_Font = New Font(_Font, _Font.Style Or FontStyle.Underline)
 			Else
-				_Font = New Font(_Font, _Font.Style Xor FontStyle.Underline)
+				_Font = New Font(_Font, _Font.Style And Not FontStyle.Underline)
 			End If
 		End Set
 	End Property
@@ -126,7 +126,7 @@ Public Class cPrintClass
 			Return _Font.Size
 		End Get 'Get the value of the font Size
 		Set(ByVal Value As Single) 'User is specifying the font Size Value
-			_Font = New Font(_Font.Name, Value)
+			_Font = New Font(_Font.Name, Value, _Font.Style)
 		End Set
 	End Property
 	Public Property FontForeColor() As Color
@@ -283,7 +283,7 @@ Public Class cPrintClass
 	''' moves below the block and back to Page.Left. With SameLine it keeps its y and jumps to
 	''' RightMargin.
 	''' </summary>
-	Public Function pPrintM(ByVal PrintVar As String, _
+	Public Function pPrintM(ByRef PrintVar As String, _
 			Optional ByVal LeftMargin As Single = -1, _
 			Optional ByVal RightMargin As Single = -1, _
 			Optional ByVal PrintCentered As Boolean = False, _
@@ -308,7 +308,8 @@ Public Class cPrintClass
 		'         is known as "text-wrap"
 		'Date of Creation: 29 December 2000
 		'           Parameters:
-		'                   PrintVar: normal string to
+		'                   PrintVar: normal string to print; when not
+		'                         all fits, it is handed back holding the rest
 		'               LeftMargin: Left Margin (printing start)
 		'               RightMargin: for text wrapping
 		'                   PrintCentered: Center text?
@@ -357,7 +358,7 @@ Public Class cPrintClass
 
 			PrintVar = PrintVar.Substring(strFit)
 			' Asks the print loop for another page when only part of the text fitted. Only the
-			' first strFit characters were drawn.
+			' first strFit characters were drawn; PrintVar hands the rest back to the caller.
 			_Paper.HasMorePages = True
 
 		Else
@@ -374,9 +375,9 @@ Public Class cPrintClass
 			mCX = Page.Left
 		End If
 
-		' Measured from the cursor after it moved. With mCY 100, line height 16 and 3 lines, the
-		' cursor becomes 148 and 196 is returned.
-		Return mCY + sHeight * intLinesFilled
+		' The y just below the block: the moved cursor itself without SameLine. With mCY 100, line
+		' height 16 and 3 lines, the cursor becomes 148 and 148 is returned.
+		Return If(SameLine, mCY + sHeight * intLinesFilled, mCY)
 
 	End Function 'Pprint 
 
@@ -485,7 +486,7 @@ Public Class cPrintClass
 			i = InStr(PrintVar, vbCrLf)
 			If i > 0 Then
 				sToPrint = PrintVar.Substring(0, i - 1)
-				PrintVar = PrintVar.Substring(i + 2)
+				PrintVar = PrintVar.Substring(i + 1)
 			Else
 				sToPrint = PrintVar
 			End If
@@ -541,7 +542,7 @@ Public Class cPrintClass
 			mCX = Page.Left
 		End If
 
-		Return RightMargin - sWidth 'Return value is the Left x-position of the printed text
+		Return RightMargin 'Return value is the Left x-position of the printed text
 
 	End Function
 
@@ -965,7 +966,7 @@ Public Class cPrintClass
 		End If
 
 		If Not FilledBox Then
-			Mypen = New Pen(sLine)
+			Mypen = New Pen(sLine, _DrawWidth)
 			DrawRoundedRectangle(Mypen, bLeft, bTop, bWidth, bHeight, Radius)
 		End If
 
@@ -988,7 +989,7 @@ Public Class cPrintClass
 		DrawRoundedRectangle(Mypen, bLeft, bTop, bWidth, bHeight, Radius)
 
 		'Now With a new color sLine, create a new border around the fill
-		Mypen = New Pen(sLine)
+		Mypen = New Pen(sLine, _DrawWidth)
 		DrawRoundedRectangle(Mypen, bLeft, bTop, bWidth, bHeight, Radius)
 
 
@@ -1205,7 +1206,7 @@ Public Class cPrintClass
 		If SubTitle.Length > 0 Then msTitleSub = SubTitle
 		If ItalicMain Then vBStyle = vBStyle Or FontStyle.Italic
 
-		_Font = New Font(_Font.Name, 14, FontStyle.Bold)
+		_Font = New Font(_Font.Name, 14, vBStyle)
 		pCenter(msTitleMain, , , ) ' default width and left margin
 		' activate alternate font to print 2nd line
 		_Font = New Font(_Font.Name, 11, FontStyle.Regular)    ' alternate font
@@ -1303,9 +1304,6 @@ Public Class cPrintClass
 			iRadius = 1 ' minimum radius of corner arcs is 1
 			r = 2
 		End If
-
-		' Every outline is stroked at DrawWidth, whatever width the pen was created with.
-		DrawPen.Width = _DrawWidth
 
 		' define the path around the rectangle, starting along the top edge
 		gp.AddLine(X + iRadius, Y, X + iWidth - iRadius, Y)

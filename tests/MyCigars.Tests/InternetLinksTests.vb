@@ -121,6 +121,80 @@ Public Class InternetLinksTests
         links.Close()
     End Sub
 
+    <Fact>
+    Public Sub PrintingACentredTextKeepsEveryLineWhole()
+        Dim cp As New cPrintClass
+        Dim together As Bitmap = PrintedPage(cp, Sub() cp.pCenter("Havana House" & vbCrLf & "Cuban cigars"))
+        Dim apart As Bitmap = PrintedPage(cp, Sub()
+                                                  cp.pCenter("Havana House")
+                                                  cp.pCenter("Cuban cigars")
+                                              End Sub)
+        Assert.True(SamePicture(together, apart))
+    End Sub
+
+    <Fact>
+    Public Sub PrintingFontStylesAreTurnedOffKeptAtANewSizeAndTheMainTitleCanBeItalic()
+        Dim cp As New cPrintClass
+        cp.FontBold = False
+        cp.FontItalic = False
+        cp.FontStrikeout = False
+        cp.FontUnderline = False
+        Assert.Equal(FontStyle.Regular, cp.PrinterFont.Style)
+        cp.FontBold = True
+        cp.FontUnderline = True
+        cp.FontSize = 14
+        Assert.Equal(FontStyle.Bold Or FontStyle.Underline, cp.PrinterFont.Style)
+        Dim upright As Bitmap = PrintedPage(cp, Sub() cp.pHeader("Havana House"))
+        Dim italic As Bitmap = PrintedPage(cp, Sub() cp.pHeader("Havana House", , True))
+        Assert.False(SamePicture(upright, italic))
+    End Sub
+
+    <Fact>
+    Public Sub PrintingAFilledRoundedBoxFillsItsInside()
+        Dim cp As New cPrintClass
+        ' 100 to 400 by 200 to 260 points, 4 pixels to 3 points on the preview: y 274 lies 5 points inside.
+        Dim page As Bitmap = PrintedPage(cp, Sub() cp.pRoundedBox(100, 200, 300, 60, , , ColorTranslator.ToOle(Color.Red), True))
+        Assert.Equal(Color.Red.ToArgb(), page.GetPixel(333, 274).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub PrintingATextLongerThanThePageHandsBackTheRestForTheNextPage()
+        Dim cp As New cPrintClass
+        Dim text As String = String.Join(" ", Enumerable.Repeat("Havana House sells Cuban cigars.", 300))
+        Dim rest As String = text
+        Dim more As Boolean
+        PrintedPage(cp, Sub()
+                            cp.pPrintM(rest)
+                            more = cp.HasMorePages
+                        End Sub)
+        Assert.True(more)
+        Assert.NotEqual(text, rest)
+        Assert.EndsWith(rest, text)
+    End Sub
+
+    ''' <summary>One page printed to a preview, with cPrintClass handed the page as the links screen's
+    ''' PrintPage does.</summary>
+    Private Shared Function PrintedPage(ByVal cp As cPrintClass, ByVal draw As Action) As Bitmap
+        Dim preview As New PreviewPrintController()
+        Dim document As New PrintDocument With {.PrintController = preview}
+        AddHandler document.PrintPage, Sub(sender, e)
+                                           cp.PrintPage = e
+                                           draw()
+                                           e.HasMorePages = False
+                                       End Sub
+        document.Print()
+        Return CType(preview.GetPreviewPageInfo()(0).Image, Bitmap)
+    End Function
+
+    Private Shared Function SamePicture(ByVal a As Bitmap, ByVal b As Bitmap) As Boolean
+        For y As Integer = 0 To a.Height - 1
+            For x As Integer = 0 To a.Width - 1
+                If a.GetPixel(x, y) <> b.GetPixel(x, y) Then Return False
+            Next
+        Next
+        Return True
+    End Function
+
     Private Shared Function OpenLinks(ByVal main As frmMyCigars) As frmInternetLinks
         main.mnuInternetLinks.PerformClick()
         Dim links As frmInternetLinks = MyCigars.My.MyProject.Forms.frmInternetLinks
