@@ -147,7 +147,7 @@ Friend Class frmUpdateDatabase
         '--- create file object
         Dim objFSO As New Scripting.FileSystemObject
         Dim objFile As Scripting.File
-        objFile = objFSO.GetFile(objFSO.GetFile(strFile).Path)
+        objFile = objFSO.GetFile(strFile)
 
         '--- get filesize
         nBytes = CInt(objFile.Size)

@@ -16,12 +16,6 @@ Namespace Global.Scripting
             m_Info = Info
         End Sub
 
-        Public ReadOnly Property Path() As String
-            Get
-                Return m_Info.FullName
-            End Get
-        End Property
-
         Public ReadOnly Property Size() As Long
             Get
                 m_Info.Refresh()
