@@ -29,14 +29,14 @@ Partial Public Class frmUser
 				' stored in ButtonPicture are always JPEG.
 				Picture3.Image.Save(SourcePicFileName, ImageFormat.Jpeg)
 
-				Dim big As New IO.FileStream(SourcePicFileName, _
+				Dim fsImage As New IO.FileStream(SourcePicFileName, _
 				   IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
 
 				' VB array bounds are inclusive, so Length - 1 gives exactly one slot per byte of
 				' the file.
-				ReDim filebytearray(big.Length - 1)
-				big.Read(filebytearray, 0, filebytearray.Length)
-				big.Close()
+				ReDim filebytearray(fsImage.Length - 1)
+				fsImage.Read(filebytearray, 0, filebytearray.Length)
+				fsImage.Close()
 
 				strSql = "SELECT * FROM ButtonPictures"
 
@@ -286,11 +286,11 @@ Partial Public Class frmUser
 				Dim imdata1() As Byte
 				imdata1 = dsPictureComposite.Tables("Pictures").Rows(0)("ButtonPicture")
 				Dim streamimage1 As New IO.MemoryStream(imdata1)
-				Dim image11 As Image = Image.FromStream(streamimage1)
-				Picture3.Image = image11
+				Dim picImage As Image = Image.FromStream(streamimage1)
+				Picture3.Image = picImage
 
 				' A copy of the decoded image, which no longer needs the stream once it is closed.
-				Dim bm As New Bitmap(image11)
+				Dim bm As New Bitmap(picImage)
 				streamimage1.Close()
 
 				Picture3.Image = bm
