@@ -102,8 +102,6 @@ Partial Public Class frmUser
 	End Sub
 
 	Private Sub cmdPasteBackPic_Click(sender As System.Object, e As System.EventArgs) Handles cmdPasteBackPic.Click
-		Dim stream As New MemoryStream
-
 		Try
 
 			If My.Computer.Clipboard.ContainsImage Then
@@ -116,7 +114,6 @@ Partial Public Class frmUser
 				Dim NewPath = m_Path & "\" & "TempPicture.jpeg"
 
 				Dim fsImage As New IO.FileStream(NewPath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
-				Dim mySr As New StreamReader(fsImage)
 
 				' load the picture file into memory
 				Dim myImage(fsImage.Length - 1) As Byte
