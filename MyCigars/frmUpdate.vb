@@ -83,8 +83,6 @@ Public Class frmUpdate
         Dim ds As DataSet
         Dim strSelect As String
         Dim dr As DataRow
-        Dim str1 As String
-        Dim str2 As String
 
         '
         'Get ShowColor values from database
@@ -95,12 +93,10 @@ Public Class frmUpdate
         da.Fill(ds, "FormSetUp")
         If ds.Tables("FormSetUp").Rows.Count > 0 Then
             dr = ds.Tables("FormSetUp").Rows(0)
-            str1 = dr("FormBackColor").ToString
-            str2 = dr("FormTextForeColor").ToString
 
 
-            BackColor = SelectColors(str1)
-            Label1.ForeColor = SelectColors(str2)
+            BackColor = SelectColors(dr("FormBackColor").ToString)
+            Label1.ForeColor = SelectColors(dr("FormTextForeColor").ToString)
             btnExit.ForeColor = SelectColors(dr("ButtonForeColor").ToString & "")
             btnExit.BackgroundImage = frmMyCigars.picButtonBackPicture.Image
             btnDownload.ForeColor = SelectColors(dr("ButtonForeColor").ToString & "")
