@@ -932,7 +932,6 @@ Public Class cPrintClass
 		Dim sFill, sLine As Color
 		Dim sHeight As Single
 		Dim MyBrush As SolidBrush
-		Dim gr As System.Drawing.Graphics
 		Dim Mypen As Pen
 		sHeight = _Paper.Graphics.MeasureString("Morgan", _Font).Height
 
@@ -984,7 +983,6 @@ Public Class cPrintClass
 		Mypen = New Pen(MyBrush, bHeight / 2) 'Assign a real large pen size
 
 		'Draw to fill in the current Border with the new fill color/erase current border
-		gr = _Paper.Graphics
 		Mypen.Alignment = Drawing2D.PenAlignment.Inset
 		DrawRoundedRectangle(Mypen, bLeft, bTop, bWidth, bHeight, Radius)
 
