@@ -172,13 +172,11 @@ Module mCigar
     End Sub
 
     Public Sub StretchSourcePictureFromPicture(ByVal picSrc As Bitmap, ByVal picDest As PictureBox)
-        Dim bm0 As Bitmap
         Dim bm1 As Bitmap
         Dim gr1 As Graphics
         ' Every error is skipped. A zero-sized PictureBox makes the Bitmap constructor throw, bm1
         ' stays Nothing, and the box ends up with no image.
         On Error Resume Next
-        bm0 = picSrc
         ' Make a Bitmap to hold the result. The original image is
         ' too small. Enlarge it to fill the PictureBox.
         bm1 = New Bitmap(picDest.Width, picDest.Height)
@@ -186,7 +184,7 @@ Module mCigar
         ' Associate a Graphics object with the Bitmap.
         gr1 = Graphics.FromImage(bm1)
         ' Draw a stretched image.
-        gr1.DrawImage(bm0, 0, 0, bm1.Width + 1, bm1.Height + 1)
+        gr1.DrawImage(picSrc, 0, 0, bm1.Width + 1, bm1.Height + 1)
         ' Display the result.
         picDest.Image = bm1
         gr1.Dispose()
