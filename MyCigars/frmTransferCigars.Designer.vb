@@ -31,13 +31,13 @@ Partial Class frmTransferCigars
         Me.Label12 = New System.Windows.Forms.Label
         Me.cboGroup1 = New System.Windows.Forms.ComboBox
         Me.lstType1 = New System.Windows.Forms.ListBox
-        Me.lstDrinks1 = New System.Windows.Forms.ListBox
+        Me.lstCigar1 = New System.Windows.Forms.ListBox
         Me.Label6 = New System.Windows.Forms.Label
         Me.Label7 = New System.Windows.Forms.Label
         Me.Label8 = New System.Windows.Forms.Label
         Me.Label9 = New System.Windows.Forms.Label
         Me.Label10 = New System.Windows.Forms.Label
-        Me.cboDrinks1 = New System.Windows.Forms.ComboBox
+        Me.cboCigar1 = New System.Windows.Forms.ComboBox
         Me.cboType1 = New System.Windows.Forms.ComboBox
         Me.cboCountry1 = New System.Windows.Forms.ComboBox
         Me.cboLanguage1 = New System.Windows.Forms.ComboBox
@@ -51,13 +51,13 @@ Partial Class frmTransferCigars
         Me.Label13 = New System.Windows.Forms.Label
         Me.cboGroup0 = New System.Windows.Forms.ComboBox
         Me.lstType0 = New System.Windows.Forms.ListBox
-        Me.lstDrinks0 = New System.Windows.Forms.ListBox
+        Me.lstCigar0 = New System.Windows.Forms.ListBox
         Me.Label5 = New System.Windows.Forms.Label
         Me.Label4 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
-        Me.cboDrinks0 = New System.Windows.Forms.ComboBox
+        Me.cboCigar0 = New System.Windows.Forms.ComboBox
         Me.cboType0 = New System.Windows.Forms.ComboBox
         Me.cboCountry0 = New System.Windows.Forms.ComboBox
         Me.cboLanguage0 = New System.Windows.Forms.ComboBox
@@ -90,13 +90,13 @@ Partial Class frmTransferCigars
         Me.Frame2.Controls.Add(Me.Label12)
         Me.Frame2.Controls.Add(Me.cboGroup1)
         Me.Frame2.Controls.Add(Me.lstType1)
-        Me.Frame2.Controls.Add(Me.lstDrinks1)
+        Me.Frame2.Controls.Add(Me.lstCigar1)
         Me.Frame2.Controls.Add(Me.Label6)
         Me.Frame2.Controls.Add(Me.Label7)
         Me.Frame2.Controls.Add(Me.Label8)
         Me.Frame2.Controls.Add(Me.Label9)
         Me.Frame2.Controls.Add(Me.Label10)
-        Me.Frame2.Controls.Add(Me.cboDrinks1)
+        Me.Frame2.Controls.Add(Me.cboCigar1)
         Me.Frame2.Controls.Add(Me.cboType1)
         Me.Frame2.Controls.Add(Me.cboCountry1)
         Me.Frame2.Controls.Add(Me.cboLanguage1)
@@ -173,14 +173,14 @@ Partial Class frmTransferCigars
         Me.lstType1.TabIndex = 13
         Me.lstType1.Visible = False
         '
-        'lstDrinks1
+        'lstCigar1
         '
-        Me.lstDrinks1.FormattingEnabled = True
-        Me.lstDrinks1.Location = New System.Drawing.Point(25, 206)
-        Me.lstDrinks1.Name = "lstDrinks1"
-        Me.lstDrinks1.Size = New System.Drawing.Size(92, 17)
-        Me.lstDrinks1.TabIndex = 12
-        Me.lstDrinks1.Visible = False
+        Me.lstCigar1.FormattingEnabled = True
+        Me.lstCigar1.Location = New System.Drawing.Point(25, 206)
+        Me.lstCigar1.Name = "lstCigar1"
+        Me.lstCigar1.Size = New System.Drawing.Size(92, 17)
+        Me.lstCigar1.TabIndex = 12
+        Me.lstCigar1.Visible = False
         '
         'Label6
         '
@@ -231,13 +231,13 @@ Partial Class frmTransferCigars
         Me.Label10.TabIndex = 6
         Me.Label10.Text = "To the Datebase:"
         '
-        'cboDrinks1
+        'cboCigar1
         '
-        Me.cboDrinks1.FormattingEnabled = True
-        Me.cboDrinks1.Location = New System.Drawing.Point(17, 202)
-        Me.cboDrinks1.Name = "cboDrinks1"
-        Me.cboDrinks1.Size = New System.Drawing.Size(137, 21)
-        Me.cboDrinks1.TabIndex = 5
+        Me.cboCigar1.FormattingEnabled = True
+        Me.cboCigar1.Location = New System.Drawing.Point(17, 202)
+        Me.cboCigar1.Name = "cboCigar1"
+        Me.cboCigar1.Size = New System.Drawing.Size(137, 21)
+        Me.cboCigar1.TabIndex = 5
         '
         'cboType1
         '
@@ -288,13 +288,13 @@ Partial Class frmTransferCigars
         Me.Frame1.Controls.Add(Me.Label13)
         Me.Frame1.Controls.Add(Me.cboGroup0)
         Me.Frame1.Controls.Add(Me.lstType0)
-        Me.Frame1.Controls.Add(Me.lstDrinks0)
+        Me.Frame1.Controls.Add(Me.lstCigar0)
         Me.Frame1.Controls.Add(Me.Label5)
         Me.Frame1.Controls.Add(Me.Label4)
         Me.Frame1.Controls.Add(Me.Label3)
         Me.Frame1.Controls.Add(Me.Label2)
         Me.Frame1.Controls.Add(Me.Label1)
-        Me.Frame1.Controls.Add(Me.cboDrinks0)
+        Me.Frame1.Controls.Add(Me.cboCigar0)
         Me.Frame1.Controls.Add(Me.cboType0)
         Me.Frame1.Controls.Add(Me.cboCountry0)
         Me.Frame1.Controls.Add(Me.cboLanguage0)
@@ -371,14 +371,14 @@ Partial Class frmTransferCigars
         Me.lstType0.TabIndex = 12
         Me.lstType0.Visible = False
         '
-        'lstDrinks0
+        'lstCigar0
         '
-        Me.lstDrinks0.FormattingEnabled = True
-        Me.lstDrinks0.Location = New System.Drawing.Point(214, 202)
-        Me.lstDrinks0.Name = "lstDrinks0"
-        Me.lstDrinks0.Size = New System.Drawing.Size(92, 17)
-        Me.lstDrinks0.TabIndex = 11
-        Me.lstDrinks0.Visible = False
+        Me.lstCigar0.FormattingEnabled = True
+        Me.lstCigar0.Location = New System.Drawing.Point(214, 202)
+        Me.lstCigar0.Name = "lstCigar0"
+        Me.lstCigar0.Size = New System.Drawing.Size(92, 17)
+        Me.lstCigar0.TabIndex = 11
+        Me.lstCigar0.Visible = False
         '
         'Label5
         '
@@ -429,13 +429,13 @@ Partial Class frmTransferCigars
         Me.Label1.TabIndex = 6
         Me.Label1.Text = "From the Datebase:"
         '
-        'cboDrinks0
+        'cboCigar0
         '
-        Me.cboDrinks0.FormattingEnabled = True
-        Me.cboDrinks0.Location = New System.Drawing.Point(209, 202)
-        Me.cboDrinks0.Name = "cboDrinks0"
-        Me.cboDrinks0.Size = New System.Drawing.Size(137, 21)
-        Me.cboDrinks0.TabIndex = 5
+        Me.cboCigar0.FormattingEnabled = True
+        Me.cboCigar0.Location = New System.Drawing.Point(209, 202)
+        Me.cboCigar0.Name = "cboCigar0"
+        Me.cboCigar0.Size = New System.Drawing.Size(137, 21)
+        Me.cboCigar0.TabIndex = 5
         '
         'cboType0
         '
@@ -642,13 +642,13 @@ Partial Class frmTransferCigars
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents cboGroup1 As System.Windows.Forms.ComboBox
     Friend WithEvents lstType1 As System.Windows.Forms.ListBox
-    Friend WithEvents lstDrinks1 As System.Windows.Forms.ListBox
+    Friend WithEvents lstCigar1 As System.Windows.Forms.ListBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents cboDrinks1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cboCigar1 As System.Windows.Forms.ComboBox
     Friend WithEvents cboType1 As System.Windows.Forms.ComboBox
     Friend WithEvents cboCountry1 As System.Windows.Forms.ComboBox
     Friend WithEvents cboLanguage1 As System.Windows.Forms.ComboBox
@@ -659,13 +659,13 @@ Partial Class frmTransferCigars
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents cboGroup0 As System.Windows.Forms.ComboBox
     Friend WithEvents lstType0 As System.Windows.Forms.ListBox
-    Friend WithEvents lstDrinks0 As System.Windows.Forms.ListBox
+    Friend WithEvents lstCigar0 As System.Windows.Forms.ListBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents cboDrinks0 As System.Windows.Forms.ComboBox
+    Friend WithEvents cboCigar0 As System.Windows.Forms.ComboBox
     Friend WithEvents cboType0 As System.Windows.Forms.ComboBox
     Friend WithEvents cboCountry0 As System.Windows.Forms.ComboBox
     Friend WithEvents cboLanguage0 As System.Windows.Forms.ComboBox

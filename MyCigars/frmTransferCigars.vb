@@ -194,8 +194,8 @@ Public Class frmTransferCigars
     Private Sub LoadCigarFrom()
         Dim da As OleDbDataAdapter
 
-        Me.cboDrinks0.Items.Clear()
-        Me.lstDrinks0.Items.Clear()
+        Me.cboCigar0.Items.Clear()
+        Me.lstCigar0.Items.Clear()
         strSql = "SELECT * FROM Cigars ORDER BY CigarName"
         dsCigarFrom = New DataSet
         da = New OleDbDataAdapter(strSql, FromCon)
@@ -206,8 +206,8 @@ Public Class frmTransferCigars
             ' so index i means the same cigar in both. Any change must keep the two lists aligned.
             ' A DBNull counter makes CLng throw.
             For intCount = 0 To dsCigarFrom.Tables("CigarFrom").Rows.Count - 1
-                Me.cboDrinks0.Items.Add(dsCigarFrom.Tables("CigarFrom").Rows(intCount).Item("CigarName").ToString)
-                Me.lstDrinks0.Items.Add(CLng(dsCigarFrom.Tables("CigarFrom").Rows(intCount).Item("CigarCounter")))
+                Me.cboCigar0.Items.Add(dsCigarFrom.Tables("CigarFrom").Rows(intCount).Item("CigarName").ToString)
+                Me.lstCigar0.Items.Add(CLng(dsCigarFrom.Tables("CigarFrom").Rows(intCount).Item("CigarCounter")))
             Next
         End If
         da.Dispose()
@@ -216,8 +216,8 @@ Public Class frmTransferCigars
     Private Sub LoadCigarTo()
         Dim da As OleDbDataAdapter
 
-        Me.cboDrinks1.Items.Clear()
-        Me.lstDrinks1.Items.Clear()
+        Me.cboCigar1.Items.Clear()
+        Me.lstCigar1.Items.Clear()
         strSql = "SELECT * FROM Cigars ORDER BY CigarName"
         dsCigarTo = New DataSet
         da = New OleDbDataAdapter(strSql, ToCon)
@@ -225,8 +225,8 @@ Public Class frmTransferCigars
         Dim intCount As Integer
         If dsCigarTo.Tables("CigarTo").Rows.Count > 0 Then
             For intCount = 0 To dsCigarTo.Tables("CigarTo").Rows.Count - 1
-                Me.cboDrinks1.Items.Add(dsCigarTo.Tables("CigarTo").Rows(intCount).Item("CigarName").ToString)
-                Me.lstDrinks1.Items.Add(CLng(dsCigarTo.Tables("CigarTo").Rows(intCount).Item("CigarCounter")))
+                Me.cboCigar1.Items.Add(dsCigarTo.Tables("CigarTo").Rows(intCount).Item("CigarName").ToString)
+                Me.lstCigar1.Items.Add(CLng(dsCigarTo.Tables("CigarTo").Rows(intCount).Item("CigarCounter")))
             Next
         End If
         da.Dispose()
@@ -311,11 +311,11 @@ Public Class frmTransferCigars
         da.Dispose()
         da = Nothing
     End Sub
-    Private Sub SelectDrinks()
+    Private Sub SelectCigar()
         Try
             strSql = "SELECT * FROM Cigars WHERE CLng(CigarCounter) ="
 
-            strSql = strSql & Chr(34) & CLng(Me.lstDrinks0.SelectedItem) & Chr(34)
+            strSql = strSql & Chr(34) & CLng(Me.lstCigar0.SelectedItem) & Chr(34)
             dsCigarFrom = New DataSet
 
             Dim da = New OleDbDataAdapter(strSql, FromCon)
@@ -727,11 +727,11 @@ Public Class frmTransferCigars
 
     End Sub
 
-    Private Sub cboRecipe0_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboDrinks0.SelectedIndexChanged
+    Private Sub cboCigar0_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCigar0.SelectedIndexChanged
         Me.lblDone.Visible = False
-        If Len(cboDrinks0.Text) = 0 Then Exit Sub
+        If Len(cboCigar0.Text) = 0 Then Exit Sub
 
-        Me.lstDrinks0.SelectedIndex = Me.cboDrinks0.SelectedIndex
+        Me.lstCigar0.SelectedIndex = Me.cboCigar0.SelectedIndex
 
 
         Me.btnStart1.Enabled = False
@@ -741,8 +741,8 @@ Public Class frmTransferCigars
         Me.btnStart5.Enabled = False
         Me.btnStart6.Enabled = False
 
-        Me.cboDrinks1.Text = Me.cboDrinks0.Text
-        SelectDrinks()
+        Me.cboCigar1.Text = Me.cboCigar0.Text
+        SelectCigar()
     End Sub
 
     Private Sub cboType0_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboType0.SelectedIndexChanged
@@ -769,7 +769,7 @@ Public Class frmTransferCigars
     ''' boolFirst, so later ones keep the selections, and a form whose Load failed and is closing loads
     ''' nothing.
     ''' </summary>
-    Private Sub frmTransferRecipe_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub frmTransferCigars_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         On Error Resume Next
         If boolFirst = False Then
             Exit Sub
@@ -789,7 +789,7 @@ Public Class frmTransferCigars
     ''' ShowText runs first, so a missing caption row stops the form before colours are applied. Any
     ''' error here shows the message and closes the form.
     ''' </summary>
-    Private Sub frmTransferDrinks_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTransferCigars_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ShowText()
             ShowColors()

@@ -431,7 +431,7 @@ Public Class ReferenceScreensTests
                     Tuple.Create(transfer.cboCountry0, "Nicaragua", transfer.btnStart2, {"Bravo", "Delta"}),
                     Tuple.Create(transfer.cboType0, "Robusto", transfer.btnStart3, {"Bravo", "Charlie"}),
                     Tuple.Create(transfer.cboGroup0, "Mild", transfer.btnStart5, {"Alpha", "Charlie"}),
-                    Tuple.Create(transfer.cboDrinks0, "Delta", transfer.btnStart4, {"Delta"})}
+                    Tuple.Create(transfer.cboCigar0, "Delta", transfer.btnStart4, {"Delta"})}
         For Each way In ways
             way.Item1.SelectedItem = way.Item2
             way.Item3.PerformClick()
