@@ -474,7 +474,7 @@ Public Class frmTransferCigars
 
             dr = ds.Tables("CigarTo").NewRow
             Dim dz As DataRow
-            Dim myConnectionBuilder As OleDb.OleDbCommandBuilder
+            Dim myCommandBuilder As OleDb.OleDbCommandBuilder
 
             If dsCigarTo IsNot Nothing AndAlso dsCigarTo.Tables("CigarTo").Rows.Count > 0 Then dz = dsCigarTo.Tables("CigarTo").Rows(0)
 
@@ -547,7 +547,7 @@ Public Class frmTransferCigars
             ds.Tables("CigarTo").Rows.Add(dr)
             ' The command builder must exist before Update, because it supplies the INSERT
             ' statement. Update then sends only the row just added.
-            myConnectionBuilder = New OleDb.OleDbCommandBuilder(da)
+            myCommandBuilder = New OleDb.OleDbCommandBuilder(da)
             da.Update(ds, "CigarTo")
             WriteTransferCigars = True
         Catch
