@@ -3,14 +3,6 @@ Imports System.Data.OleDb
 Partial Public Class frmInternetLinks
     Inherits System.Windows.Forms.Form
 
-    '*******************************************
-    '***** Some variables to work with     *****
-    '*******************************************
-
-    '*******************************************
-    '***** The datasets                    *****
-    '*******************************************
-
     ''' <summary>
     ''' This fills dsInternetLinks with the selected link. It returns False when no row matches or
     ''' the query fails.

@@ -5,9 +5,6 @@ Imports Microsoft.Office.Interop
 Partial Public Class frmInternetLinks
     Inherits System.Windows.Forms.Form
 
-#Region " Fields "
-#End Region
-
 #Region " Methods "
     ''' <summary>
     ''' The text lists and number lists must be filled from the same dataset in a single loop.
