@@ -253,14 +253,14 @@ Partial Public Class frmInternetLinks
                 ' anything else the user's language. Each TypeID goes into lstType0 and lstType1
                 ' at the same index as its text in cboType_0 and cboType_1.
                 If m_FileExt = "English" Then
-                    Me.cboType_0.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextEnglish").ToString() & "" & "")
+                    Me.cboType_0.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextEnglish").ToString() & "")
                     Me.lstType0.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
-                    Me.cboType_1.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextEnglish").ToString() & "" & "")
+                    Me.cboType_1.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextEnglish").ToString() & "")
                     Me.lstType1.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
                 Else
-                    Me.cboType_0.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextYourLanguage").ToString() & "" & "")
+                    Me.cboType_0.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextYourLanguage").ToString() & "")
                     Me.lstType0.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
-                    Me.cboType_1.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextYourLanguage").ToString() & "" & "")
+                    Me.cboType_1.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextYourLanguage").ToString() & "")
                     Me.lstType1.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
                 End If
                 ' lstType lists the types of the group chosen in lstGroup, with their TypeIDs in
@@ -334,14 +334,14 @@ Partial Public Class frmInternetLinks
                 ' Each TypeID is added at the same index as its text, keeping the combos and the
                 ' ID lists paired.
                 If m_FileExt = "English" Then
-                    Me.cboType_0.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextEnglish").ToString() & "" & "")
+                    Me.cboType_0.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextEnglish").ToString() & "")
                     Me.lstType0.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
-                    Me.cboType_1.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextEnglish").ToString() & "" & "")
+                    Me.cboType_1.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextEnglish").ToString() & "")
                     Me.lstType1.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
                 Else
-                    Me.cboType_0.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextYourLanguage").ToString() & "" & "")
+                    Me.cboType_0.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextYourLanguage").ToString() & "")
                     Me.lstType0.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
-                    Me.cboType_1.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextYourLanguage").ToString() & "" & "")
+                    Me.cboType_1.Items.Add(ds.Tables("InternetType").Rows(intCounter)("TypeTextYourLanguage").ToString() & "")
                     Me.lstType1.Items.Add(CLng(ds.Tables("InternetType").Rows(intCounter)("TypeID")))
                 End If
                 ' lstType lists the types of the group chosen in lstGroup, with their TypeIDs in
