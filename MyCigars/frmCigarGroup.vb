@@ -55,12 +55,12 @@ Public Class frmCigarGroup
 
         ' If no English row exists either, this throws and the Load handler shows the message and
         ' closes the form.
-        Dim microw As DataRow = dsLanguage.Tables("Language").Rows(0)
-        Me.Text = microw.Item("Form").ToString
-        Me.Label1.Text = microw.Item("Label1").ToString
-        Me.Label2.Text = microw.Item("Label2").ToString
-        Me.Frame1.Text = microw.Item("Frame1").ToString
-        microw = Nothing
+        Dim drLanguage As DataRow = dsLanguage.Tables("Language").Rows(0)
+        Me.Text = drLanguage.Item("Form").ToString
+        Me.Label1.Text = drLanguage.Item("Label1").ToString
+        Me.Label2.Text = drLanguage.Item("Label2").ToString
+        Me.Frame1.Text = drLanguage.Item("Frame1").ToString
+        drLanguage = Nothing
     End Sub
 #End Region
     Private Sub LoadList1()
@@ -139,13 +139,13 @@ Public Class frmCigarGroup
 
         ' When no record matches, nothing is written.
         If dsCigarGroup.Tables("CigarGroup").Rows.Count > 0 Then
-            Dim microwx As DataRow = dsCigarGroup.Tables("CigarGroup").Rows(0)
-            microwx.Item("CigarGroup") = TextBox1.Text
-            microwx.Item("CigarGroupNote") = TextBox2.Text
+            Dim drGroup As DataRow = dsCigarGroup.Tables("CigarGroup").Rows(0)
+            drGroup.Item("CigarGroup") = TextBox1.Text
+            drGroup.Item("CigarGroupNote") = TextBox2.Text
             ' Without this builder the adapter has no update command to write the changed row.
-            Dim blnSC As New OleDbCommandBuilder(dadCigarGroup)
+            Dim cmdBuilder As New OleDbCommandBuilder(dadCigarGroup)
             dadCigarGroup.Update(dsCigarGroup, "CigarGroup")
-            microwx = Nothing
+            drGroup = Nothing
         End If
     End Sub
 
@@ -188,18 +188,18 @@ Public Class frmCigarGroup
         UpdateGroup()
         TextBox1.Text = ""
         TextBox2.Text = ""
-        Dim microw As DataRow
+        Dim drNew As DataRow
         strSql = "SELECT * FROM CigarGroup"
         Dim dsCigarGroup As New DataSet
         Dim dadCigarGroup As New OleDbDataAdapter(strSql, ConCigars)
         dadCigarGroup.Fill(dsCigarGroup, "CigarGroup")
-        microw = dsCigarGroup.Tables("CigarGroup").NewRow()
-        microw.Item("CigarGroup") = "???"
-        dsCigarGroup.Tables("CigarGroup").Rows.Add(microw)
+        drNew = dsCigarGroup.Tables("CigarGroup").NewRow()
+        drNew.Item("CigarGroup") = "???"
+        dsCigarGroup.Tables("CigarGroup").Rows.Add(drNew)
 
         ' The command builder supplies the insert and update commands that the adapter's Update
         ' call needs.
-        Dim cbWineTable As New OleDbCommandBuilder(dadCigarGroup)
+        Dim cmdBuilder As New OleDbCommandBuilder(dadCigarGroup)
         dadCigarGroup.Update(dsCigarGroup, "CigarGroup")
 
         strSql = "SELECT * FROM CigarGroup ORDER BY RecordNo"
