@@ -73,13 +73,13 @@ Public Class frmCigarBrand
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim icnt As Integer
+        Dim intAnswer As Integer
         ' The brand is taken before asking: closing the question activates the form again, which
         ' reloads the list and selects the first brand.
         Dim lngRecordNo As Long = CLng(List1_1.SelectedItem)
-        icnt = MessageBox.Show("Do you really want to delete this Cigar Brand ?", Me.Text, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+        intAnswer = MessageBox.Show("Do you really want to delete this Cigar Brand ?", Me.Text, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
         ' Only Yes deletes; No and Cancel still reload the list.
-        If icnt = vbYes Then
+        If intAnswer = vbYes Then
             strSql = "DELETE * from CigarBrand WHERE CLng(RecordNo) = '" & lngRecordNo & "'"
             Dim sqlCmd As New OleDb.OleDbCommand(strSql, ConCigars)
             sqlCmd.ExecuteNonQuery()

@@ -84,13 +84,13 @@ Public Class frmCigarGroup
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim intDoItNow As Integer
+        Dim intAnswer As Integer
         ' The group is taken before asking: closing the question activates the form again, which
         ' reloads the list and selects the first group.
         Dim lngRecordNo As Long = CLng(List1_1.SelectedItem)
-        intDoItNow = MessageBox.Show("Do you really want to delete this Cigar Group ?", Me.Text, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+        intAnswer = MessageBox.Show("Do you really want to delete this Cigar Group ?", Me.Text, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
         ' Only Yes deletes; No and Cancel just reload the list.
-        If intDoItNow = DialogResult.Yes Then
+        If intAnswer = DialogResult.Yes Then
             strSql = "DELETE * from CigarGroup WHERE CLng(RecordNo) = '" & CStr(lngRecordNo) & "'"
             Dim comCigarGroup As New OleDbCommand(strSql, ConCigars)
             comCigarGroup.ExecuteNonQuery()
