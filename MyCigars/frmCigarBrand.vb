@@ -66,10 +66,10 @@ Public Class frmCigarBrand
         Dim dsShwBrand As New DataSet
 
         daShwBrand.Fill(dsShwBrand, "CigarBrand")
-        For TbsI As Integer = 0 To dsShwBrand.Tables("CigarBrand").Rows.Count - 1
-            List1.Items.Add(dsShwBrand.Tables("CigarBrand").Rows(TbsI).Item("CigarBrand").ToString)
-            List1_1.Items.Add(CLng(dsShwBrand.Tables("CigarBrand").Rows(TbsI).Item("RecordNo")))
-        Next TbsI
+        For i As Integer = 0 To dsShwBrand.Tables("CigarBrand").Rows.Count - 1
+            List1.Items.Add(dsShwBrand.Tables("CigarBrand").Rows(i).Item("CigarBrand").ToString)
+            List1_1.Items.Add(CLng(dsShwBrand.Tables("CigarBrand").Rows(i).Item("RecordNo")))
+        Next i
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
@@ -216,10 +216,10 @@ Public Class frmCigarBrand
 
         List1.Items.Clear()
         List1_1.Items.Clear()
-        For TbsI As Integer = 0 To dsNew.Tables("CigarBrand").Rows.Count - 1
-            List1.Items.Add(dsNew.Tables("CigarBrand").Rows(TbsI).Item("CigarBrand").ToString)
-            List1_1.Items.Add(CLng(dsNew.Tables("CigarBrand").Rows(TbsI).Item("RecordNo")))
-        Next TbsI
+        For i As Integer = 0 To dsNew.Tables("CigarBrand").Rows.Count - 1
+            List1.Items.Add(dsNew.Tables("CigarBrand").Rows(i).Item("CigarBrand").ToString)
+            List1_1.Items.Add(CLng(dsNew.Tables("CigarBrand").Rows(i).Item("RecordNo")))
+        Next i
         ' This raises SelectedIndexChanged. The fields were cleared above, so UpdateBrand skips
         ' saving, and the new row is then loaded.
         List1.SelectedIndex = List1.Items.Count - 1
