@@ -250,13 +250,13 @@ Public Class frmCountry
                     Text6.Text = .Tables("Country").Rows(0).Item("CountryLanguage").ToString & ""
                 End With
 
-                Dim DataRow_ As DataRow ' Row of the DataSet
+                Dim drCountry As DataRow ' Row of the DataSet
                 ' select row 0 (first row)
-                DataRow_ = dsMyDataSet.Tables("Country").Rows(0)
+                drCountry = dsMyDataSet.Tables("Country").Rows(0)
 
                 ' A null flag gives an empty string through ToString and means no picture. The ""
                 ' that cmdDeletePic_Click stores reads back as an empty byte array, checked below.
-                If DataRow_.Item("CountryFlag").ToString = "" Or DataRow_.Item("CountryFlag").ToString Is Nothing Then
+                If drCountry.Item("CountryFlag").ToString = "" Or drCountry.Item("CountryFlag").ToString Is Nothing Then
                     Picture1.Image = Nothing
                     dsMyDataSet.Dispose()
                     dsMyDataSet = Nothing
@@ -267,7 +267,7 @@ Public Class frmCountry
 
                 ' The field value is converted to a byte array here. A value of another type
                 ' throws, and the error is caught below.
-                BLOBData = DataRow_.Item("CountryFlag")
+                BLOBData = drCountry.Item("CountryFlag")
 
                 If BLOBData Is Nothing OrElse BLOBData.Length = 0 Then
                     dsMyDataSet.Dispose()
