@@ -246,12 +246,12 @@ Public Class frmCigarTips
     Private Sub ShowColors()
         strSql = "SELECT * FROM FormSetUp"
         Dim adapter1 As New OleDbDataAdapter(strSql, ConCigars)
-        Dim dsMyRec As New DataSet
-        adapter1.Fill(dsMyRec, "FormSetUp")
-        If dsMyRec.Tables("FormSetUp").Rows.Count > 0 Then
+        Dim dsFormSetUp As New DataSet
+        adapter1.Fill(dsFormSetUp, "FormSetUp")
+        If dsFormSetUp.Tables("FormSetUp").Rows.Count > 0 Then
             Dim dr As DataRow
             Dim BackColour, TextColour As String
-            dr = dsMyRec.Tables("FormSetUp").Rows(0)
+            dr = dsFormSetUp.Tables("FormSetUp").Rows(0)
             BackColour = dr.Item("FormBackColor").ToString
             TextColour = dr.Item("FormTextForeColor").ToString
             Me.BackColor = SelectColors(BackColour)
