@@ -99,10 +99,8 @@ Public Class frmCigarType
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
-        Dim myFrm = frmHelp
-        myFrm.Label1.Text = "frmCigarType"
+        frmHelp.Label1.Text = "frmCigarType"
         frmHelp.Show()
-        myFrm = Nothing
     End Sub
 
     ''' <summary>

@@ -87,7 +87,6 @@ Public Class frmCountry
     Private Sub ShowColors()
         Try
             Dim dsFormSetUp As System.Data.DataSet
-            Dim dsdrFormSetUp As DataRowCollection
             Dim myDataAdapter1 As System.Data.OleDb.OleDbDataAdapter
             Dim strBackColor As String
             Dim strTextForeColor As String
@@ -99,7 +98,6 @@ Public Class frmCountry
 
             ' With no FormSetUp row, the designer colours stay in place.
             If dsFormSetUp.Tables("FormSetUp").Rows.Count > 0 Then
-                dsdrFormSetUp = dsFormSetUp.Tables("FormSetUp").Rows
 
                 strBackColor = dsFormSetUp.Tables("FormSetUp").Rows(0).Item("FormBackColor").ToString
                 strTextForeColor = dsFormSetUp.Tables("FormSetUp").Rows(0).Item("FormTextForeColor").ToString
@@ -124,7 +122,6 @@ Public Class frmCountry
                 GroupBox2.BackColor = SelectColors(strBackColor)
 
 
-                dsdrFormSetUp = Nothing
             End If
 
             dsFormSetUp.Dispose()
@@ -596,7 +593,6 @@ Public Class frmCountry
 
                 Dim fs As System.IO.FileStream 'Dimention the filestream
                 fs = New System.IO.FileStream(My.Application.Info.DirectoryPath & "\TempPicture.bmp", IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read) 'Initialise the File Stream
-                Dim sr As System.IO.StreamReader = New System.IO.StreamReader(fs)
                 ' The array is sized to the file length. A 1024-byte file gives upper bound 1023.
                 Dim imageData(fs.Length - 1) As Byte 'Dimension a byte array
                 fs.Read(imageData, 0, fs.Length) 'Read the FileStream contents

@@ -180,7 +180,6 @@ Public Class frmRatings
     Dim myCommand As OleDbDataAdapter
     Dim myCBuilder As OleDbCommandBuilder
     Dim mydatarow As DataRow
-    Dim MyRatingNo As String
 
     ' The ID comes from the hidden list's selection, which is the rating whose text is in the
     ' boxes.
@@ -194,8 +193,7 @@ Public Class frmRatings
       mydatarow = myDataSet.Tables("CigarRatings").Rows(0)
 
       'Save Rating:
-      MyRatingNo = TextBox1.Text
-      mydatarow("RatingNo") = MyRatingNo
+      mydatarow("RatingNo") = TextBox1.Text
 
       mydatarow("RatingText") = TextBox2.Text
 
