@@ -88,8 +88,8 @@ Public Class frmCigarType
         ' reloads the list and selects the first type.
         Dim lngRecordNo As Long = CLng(List1_1.SelectedItem)
         Dim ret As Integer = MessageBox.Show("Do you really want to delete this Cigar Type ?", Text, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
-        ' 6 is DialogResult.Yes. The list is reloaded even on No or Cancel.
-        If ret = 6 Then
+        ' Only Yes deletes. The list is reloaded even on No or Cancel.
+        If ret = DialogResult.Yes Then
             strSql = "DELETE * from CigarType WHERE CLng(RecordNo) = '" & lngRecordNo & "'"
             Dim cmm As New OleDbCommand(strSql, ConCigars)
             cmm.ExecuteNonQuery()
